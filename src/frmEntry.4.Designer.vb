@@ -1,0 +1,4 @@
+Partial Class frmEntry
+    Inherits System.Windows.Forms.Form
+
+End Class
