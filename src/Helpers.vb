@@ -6,7 +6,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 
 Module Helpers
 
-    Public DAL As New AC02.DataAccessLayer
+    Public DAL As New AC02.DBLibrary.DataAccessLayer
     Public SharedTable As New DataTable
     Public SecondaryTable As New DataTable
     Public SysMsg As New AC02.SysMessages
@@ -71,7 +71,6 @@ Module Helpers
     Public Excel07ConString As String = "Provider= Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties='Excel 8.0;HDR={1}'"
 
     Sub Main(ParamArray args As String())
-        Dim DAL As New AC02.DataAccessLayer
         Dim serverInstance As String
 
         Application.EnableVisualStyles()
@@ -937,7 +936,7 @@ Module Helpers
     ''' precedence over decA, meaning amount decimals, and with neither set 0 decimals are used.
     ''' FormatNumber rounds, so 1234.567 at 2 decimals gives "1,234.57" under an en-US culture.
     ''' </summary>
-    Function FormattingNoDecimalValue(ByVal strVal As String, ByVal decP As Boolean, ByVal decA As Boolean) As String
+    Function FormattingNoDecimalValue(ByVal strVal As String, Optional ByVal decP As Boolean = False, Optional ByVal decA As Boolean = False) As String
 
         Dim strMoney As String = ""
         Dim strSQL As String = ""
