@@ -103,7 +103,7 @@ Namespace Global.AC02
                 " ProductNo, PartNo, PartName, Model, UOM, [Case], Qty, Weight, Price, Amount, Status, EntUserID, EntTimestamp) VALUES (" &
                 String.Join(", ", {Text(invoiceNo), Number(seqNo), Text(handlingClass), Text(dcNo), Number(dcSeqNo), Text(doNo), DateText(doDate), Text(commercialFlag),
                 Text(taxCode), Text(facilityCode), Text(custPONo), Text(soNo), Text(customerCode), Text(customerSection), DateText(soDate), Text(location), Text(plant),
-                Text(commodity), Text(specification), Text(orderSpec), Text(coating), Number(oiling), Number(thick), Number(width), Number(length1), Number(length2),
+                Text(commodity), Text(specification), Text(orderSpec), Text(coating), Text(oiling), Number(thick), Number(width), Number(length1), Number(length2),
                 Text(productNo), Text(partNo), Text(partName), Text(model), Text(uom), Number(caseCount), Number(qty), Number(weight), Number(price), Number(amount),
                 "'Y'", Text(userID), "GETDATE()"}) & "); " &
                 "UPDATE ACT_DC_Detail SET NextProcess = " & Text(programID) & " WHERE DCNo = " & Text(dcNo) & " AND DCSeqNo = " & Number(dcSeqNo)
