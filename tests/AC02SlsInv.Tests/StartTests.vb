@@ -1,0 +1,28 @@
+Public Class StartTests
+
+    <Fact>
+    Public Sub J1_StartWithoutArgumentsWarnsAndEnds()
+        Messages.Clear()
+        Using ticker As New Timer With {.Interval = 20}
+            AddHandler ticker.Tick, AddressOf AnswerMessages
+            ticker.Start()
+            Helpers.Main()
+        End Using
+        Assert.Equal({"Argument not found !."}, Messages)
+        Assert.Null(Open(Of frmSearch)())
+    End Sub
+
+    <Fact>
+    Public Sub J2_StartOpensSearchWithListsAndWritesTheAccessLog()
+        Run(Sub(search)
+                Assert.Equal("Administrator", search.lblUsername.Text)
+                Assert.True(search.CbPostPeriod.Items.Count >= 3)
+                Assert.Equal(3, search.CbCustomer.Items.Count)
+                Assert.Equal(2, search.CbCurrency.Items.Count)
+                Assert.Equal(2, search.CbStatus.Items.Count)
+                Assert.Equal(1, Query("SELECT UserID FROM SYS_LogUser_Detail WHERE UserID = 'ADMIN' AND ProgramID = 'AC02SlsInv' AND ExitTimestamp IS NULL").Rows.Count)
+            End Sub)
+        Assert.Equal(1, Query("SELECT UserID FROM SYS_LogUser_Detail WHERE UserID = 'ADMIN' AND ExitTimestamp IS NOT NULL").Rows.Count)
+    End Sub
+
+End Class

@@ -1,0 +1,127 @@
+' The tests' own helper: starts the program through Helpers.Main as a user would, runs a test's
+' steps once the search screen is up, answers message boxes (keeping their text) and the modal
+' dialogs, and puts the sample data back before each run.
+Imports System.Data.SqlClient
+Imports System.Runtime.ExceptionServices
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestProgram
+
+    Public ReadOnly Port As String = If(Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_PORT"), "14330")
+    Public ReadOnly Server As String = "127.0.0.1," & Port
+    Public ReadOnly AdminArgs As String() = {Server, "AC02", "sa", "secret", "ADMIN", "Y", "Y", "Y", "Y", "Y", "Y"}
+
+    ''' <summary>The text of every message box shown since the run began.</summary>
+    Public Messages As New List(Of String)
+    ''' <summary>Answers for the next message boxes; OK (or Yes) when empty.</summary>
+    Public Answers As New Queue(Of DialogResult)
+    ''' <summary>Steps to take in the next modal dialog that opens (Add Detail, Print Parameter).</summary>
+    Public DialogSteps As New Queue(Of Action(Of Form))
+
+    Private ReadOnly MessageText As Reflection.FieldInfo = GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic).GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+    Private inDialogStep As Boolean
+
+    Private Function Root() As String
+        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.File.Exists(IO.Path.Combine(folder, "README.md"))
+            folder = IO.Path.GetDirectoryName(folder)
+        Loop
+        Return folder
+    End Function
+
+    ''' <summary>Empties every table of the schema and loads the sample data again.</summary>
+    Public Sub ResetData()
+        Dim root As String = TestProgram.Root()
+        Dim tables = Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(IO.Path.Combine(root, "src", "Database", "AC02SlsInv.sql")), "CREATE TABLE (dbo\.\w+)")
+        Dim sql As String = String.Join("", tables.Cast(Of Text.RegularExpressions.Match).Select(Function(m) "DELETE FROM " & m.Groups(1).Value & "; ")) &
+            IO.File.ReadAllText(IO.Path.Combine(root, "stubs", "sqlserver", "sample-data.sql"))
+        Query(sql)
+    End Sub
+
+    ''' <summary>Runs SQL straight against the database, for setting up and checking rows.</summary>
+    Public Function Query(ByVal sql As String) As DataTable
+        Dim table As New DataTable
+        Using adapter As New SqlDataAdapter(sql, "Server=" & Server & ";Database=AC02;User ID=sa;Password=secret")
+            adapter.Fill(table)
+        End Using
+        Return table
+    End Function
+
+    Public Function Scalar(ByVal sql As String) As Object
+        Dim table As DataTable = Query(sql)
+        Return If(table.Rows.Count = 0, Nothing, table.Rows(0)(0))
+    End Function
+
+    Public Sub AnswerMessages()
+        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If form.GetType().Name = "MessageBoxForm" AndAlso form.Visible Then
+                Messages.Add(CStr(MessageText.GetValue(form)))
+                form.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), If(form.Text = "QUESTION", DialogResult.Yes, DialogResult.OK))
+            ElseIf form.Modal AndAlso form.Visible AndAlso DialogSteps.Count > 0 AndAlso Not inDialogStep AndAlso form.GetType().Name <> "frmSearch" Then
+                inDialogStep = True
+                Try
+                    DialogSteps.Dequeue()(form)
+                Finally
+                    inDialogStep = False
+                End Try
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The forms of the given type that are open now.</summary>
+    Public Function Open(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
+    End Function
+
+    ''' <summary>
+    ''' Starts the program with the given arguments (a full-rights admin by default), runs the
+    ''' steps on the search screen, then closes every screen. A failure in the steps fails the test.
+    ''' </summary>
+    Public Sub Run(ByVal steps As Action(Of frmSearch), Optional ByVal args As String() = Nothing)
+        ResetData()
+        Messages.Clear()
+        Answers.Clear()
+        DialogSteps.Clear()
+        Dim failure As ExceptionDispatchInfo = Nothing
+        Dim started As Boolean = False
+        Using ticker As New Timer With {.Interval = 20}
+            AddHandler ticker.Tick,
+                Sub()
+                    AnswerMessages()
+                    Dim search As frmSearch = Open(Of frmSearch)()
+                    If started OrElse search Is Nothing OrElse Not search.Visible Then Return
+                    started = True
+                    Try
+                        steps(search)
+                    Catch ex As Exception
+                        failure = ExceptionDispatchInfo.Capture(ex)
+                    End Try
+                    For Each form As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot search).ToList()
+                        form.Dispose()
+                    Next
+                    stateEntry = stateSearch
+                    search.Close()
+                End Sub
+            ticker.Start()
+            Helpers.Main(If(args, AdminArgs))
+        End Using
+        Dim forms = Global.AC02SlsInv.My.MyProject.Forms
+        forms.frmSearch = Nothing
+        forms.frmEntry = Nothing
+        forms.frmAddDetail = Nothing
+        forms.frmPrintParam = Nothing
+        forms.frmReport = Nothing
+        failure?.Throw()
+    End Sub
+
+    ''' <summary>Lets the screen handle what is queued (timers, dialogs) for a moment.</summary>
+    Public Sub Pump(Optional ByVal milliseconds As Integer = 100)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        Do While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+End Module
