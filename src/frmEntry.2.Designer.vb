@@ -241,7 +241,7 @@ Partial Class frmEntry
         Me.ButtonPanel.Controls.Add(Me.btnCancel)
         Me.ButtonPanel.Controls.Add(Me.lblCancel)
         Me.ButtonPanel.Location = New System.Drawing.Point(0, 74)
-        Me.ButtonPanel.Name = "ButtonPanel"
+        Me.ButtonPanel.Name = "pnlBtn"
         Me.ButtonPanel.Size = New System.Drawing.Size(1222, 56)
         Me.ButtonPanel.TabIndex = 293
         '

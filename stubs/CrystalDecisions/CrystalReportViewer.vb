@@ -8,12 +8,12 @@ Namespace CrystalDecisions.Windows.Forms
     Public Class CrystalReportViewer
         Inherits System.Windows.Forms.Control
 
-        Private ReadOnly text As New TextBox With {.Multiline = True, .ReadOnly = True, .Dock = DockStyle.Fill,
+        Private ReadOnly view As New TextBox With {.Multiline = True, .ReadOnly = True, .Dock = DockStyle.Fill,
             .ScrollBars = ScrollBars.Both, .WordWrap = False, .Font = New System.Drawing.Font(System.Drawing.FontFamily.GenericMonospace, 9)}
         Private source As Object
 
         Public Sub New()
-            Controls.Add(text)
+            Controls.Add(view)
         End Sub
 
         Public Property ActiveViewIndex As Integer
@@ -25,14 +25,14 @@ Namespace CrystalDecisions.Windows.Forms
             End Get
             Set(ByVal value As Object)
                 source = value
-                text.Text = Describe(TryCast(value, ReportDocument))
+                view.Text = Describe(TryCast(value, ReportDocument))
             End Set
         End Property
 
         ''' <summary>The text the viewer shows for a report.</summary>
         Public ReadOnly Property ReportText As String
             Get
-                Return text.Text
+                Return view.Text
             End Get
         End Property
 

@@ -20,7 +20,6 @@ Public Module TestProgram
     Public DialogSteps As New Queue(Of Action(Of Form))
 
     Private ReadOnly MessageText As Reflection.FieldInfo = GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic).GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-    Private inDialogStep As Boolean
 
     Private Function Root() As String
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
@@ -30,13 +29,13 @@ Public Module TestProgram
         Return folder
     End Function
 
-    ''' <summary>Empties every table of the schema and loads the sample data again.</summary>
+    ''' <summary>Empties every table the schema file leaves empty and loads the sample data again.</summary>
     Public Sub ResetData()
         Dim root As String = TestProgram.Root()
-        Dim tables = Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(IO.Path.Combine(root, "src", "Database", "AC02SlsInv.sql")), "CREATE TABLE (dbo\.\w+)")
-        Dim sql As String = String.Join("", tables.Cast(Of Text.RegularExpressions.Match).Select(Function(m) "DELETE FROM " & m.Groups(1).Value & "; ")) &
-            IO.File.ReadAllText(IO.Path.Combine(root, "stubs", "sqlserver", "sample-data.sql"))
-        Query(sql)
+        Dim schema As String = IO.File.ReadAllText(IO.Path.Combine(root, "src", "Database", "AC02SlsInv.sql"))
+        Dim tables = Text.RegularExpressions.Regex.Matches(schema, "CREATE TABLE (dbo\.\w+)").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value).
+            Where(Function(table) Not schema.Contains("INSERT INTO " & table))
+        Query(String.Join("", tables.Select(Function(table) "DELETE FROM " & table & "; ")) & IO.File.ReadAllText(IO.Path.Combine(root, "stubs", "sqlserver", "sample-data.sql")))
     End Sub
 
     ''' <summary>Runs SQL straight against the database, for setting up and checking rows.</summary>
@@ -58,15 +57,13 @@ Public Module TestProgram
             If form.GetType().Name = "MessageBoxForm" AndAlso form.Visible Then
                 Messages.Add(CStr(MessageText.GetValue(form)))
                 form.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), If(form.Text = "QUESTION", DialogResult.Yes, DialogResult.OK))
-            ElseIf form.Modal AndAlso form.Visible AndAlso DialogSteps.Count > 0 AndAlso Not inDialogStep AndAlso form.GetType().Name <> "frmSearch" Then
-                inDialogStep = True
-                Try
-                    DialogSteps.Dequeue()(form)
-                Finally
-                    inDialogStep = False
-                End Try
             End If
         Next
+    End Sub
+
+    Private Sub TakeDialogSteps()
+        Dim dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso TypeOf f IsNot frmSearch AndAlso f.GetType().Name <> "MessageBoxForm")
+        If dialog IsNot Nothing AndAlso DialogSteps.Count > 0 Then DialogSteps.Dequeue()(dialog)
     End Sub
 
     ''' <summary>The forms of the given type that are open now.</summary>
@@ -85,10 +82,13 @@ Public Module TestProgram
         DialogSteps.Clear()
         Dim failure As ExceptionDispatchInfo = Nothing
         Dim started As Boolean = False
-        Using ticker As New Timer With {.Interval = 20}
+        Using ticker As New Timer With {.Interval = 20}, answerer As New Timer With {.Interval = 20}, dialogs As New Timer With {.Interval = 20}
+            AddHandler answerer.Tick, AddressOf AnswerMessages
+            AddHandler dialogs.Tick, AddressOf TakeDialogSteps
+            answerer.Start()
+            dialogs.Start()
             AddHandler ticker.Tick,
                 Sub()
-                    AnswerMessages()
                     Dim search As frmSearch = Open(Of frmSearch)()
                     If started OrElse search Is Nothing OrElse Not search.Visible Then Return
                     started = True
@@ -114,6 +114,19 @@ Public Module TestProgram
         forms.frmReport = Nothing
         failure?.Throw()
     End Sub
+
+    ''' <summary>Calls a form's own event handler, as the user's key, click or focus change would.</summary>
+    Public Sub Handle(ByVal form As Form, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
+        form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(form, {form, If(e, EventArgs.Empty)})
+    End Sub
+
+    Public Function EnterKey() As KeyEventArgs
+        Return New KeyEventArgs(Keys.Enter)
+    End Function
+
+    Public Function LastMessage() As String
+        Return Messages.LastOrDefault()
+    End Function
 
     ''' <summary>Lets the screen handle what is queued (timers, dialogs) for a moment.</summary>
     Public Sub Pump(Optional ByVal milliseconds As Integer = 100)
