@@ -15,10 +15,18 @@ DO $$ BEGIN
   CREATE OPERATOR dbo.- (LEFTARG = timestamp, RIGHTARG = int, FUNCTION = dbo.subtract_days);
 EXCEPTION WHEN duplicate_function THEN NULL;
 END $$;
--- A rowversion column: a new, ever-growing 8-byte value on every insert and update.
+-- A rowversion column: a new, ever-growing 8-byte value on every insert and update. The counter is
+-- written seven bits to a byte, so that each value also reads back whole through a UTF-8 decoder,
+-- which is what Encoding.Default is under Mono.
 CREATE SEQUENCE IF NOT EXISTS dbo.rowversion_sequence;
 CREATE OR REPLACE FUNCTION dbo.touch_rowversion() RETURNS trigger LANGUAGE plpgsql AS $$
+DECLARE
+  n bigint := nextval('dbo.rowversion_sequence');
+  hex text := '';
 BEGIN
-  NEW := jsonb_populate_record(NEW, jsonb_build_object(TG_ARGV[0], '\x' || lpad(to_hex(nextval('dbo.rowversion_sequence')), 16, '0')));
+  FOR i IN REVERSE 7..0 LOOP
+    hex := hex || lpad(to_hex((n >> (7 * i)) & 127), 2, '0');
+  END LOOP;
+  NEW := jsonb_populate_record(NEW, jsonb_build_object(TG_ARGV[0], '\x' || hex));
   RETURN NEW;
 END $$;

@@ -128,6 +128,44 @@ Public Module TestProgram
         Return Messages.LastOrDefault()
     End Function
 
+    ''' <summary>Searches and opens the invoice from the grid, as a double click does.</summary>
+    Public Function OpenInvoice(ByVal search As frmSearch, ByVal invoiceNo As String) As frmEntry
+        search.btnSearch.PerformClick()
+        search.dgvSearch.CurrentCell = search.dgvSearch.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colInvoiceNo").Value = invoiceNo).Cells(1)
+        Handle(search, "dgvSearch_DoubleClick")
+        Return Open(Of frmEntry)()
+    End Function
+
+    ''' <summary>Starts a new invoice from the search screen and picks the customer by code.</summary>
+    Public Function NewInvoice(ByVal search As frmSearch, ByVal customerCode As String) As frmEntry
+        search.btnNew.PerformClick()
+        Dim entry As frmEntry = Open(Of frmEntry)()
+        entry.CbCustomer.SelectedValue = customerCode
+        Handle(entry, "CbCustomer_SelectionChangeCommitted")
+        Handle(entry, "CbCustomer_Validated")
+        Return entry
+    End Function
+
+    ''' <summary>Opens Add Detail, finds the open lines, ticks those of the given charges and presses OK.</summary>
+    Public Sub AddLines(ByVal entry As frmEntry, ByVal ParamArray charges As String())
+        DialogSteps.Enqueue(Sub(form)
+                                Dim dialog As frmAddDetail = form
+                                dialog.btnFind.PerformClick()
+                                For Each charge In charges
+                                    Tick(dialog, dialog.dgvDetail.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colDlvChargeNo").Value = charge).Index)
+                                Next
+                                dialog.btnOK.PerformClick()
+                                If dialog.Visible Then dialog.Close()
+                            End Sub)
+        entry.btnAdd.PerformClick()
+    End Sub
+
+    ''' <summary>Clicks the tick column of a row of Add Detail's grid.</summary>
+    Public Sub Tick(ByVal dialog As frmAddDetail, ByVal row As Integer)
+        dialog.dgvDetail.CurrentCell = dialog.dgvDetail.Rows(row).Cells(0)
+        Handle(dialog, "dgvDetail_CellClick", New DataGridViewCellEventArgs(0, row))
+    End Sub
+
     ''' <summary>Lets the screen handle what is queued (timers, dialogs) for a moment.</summary>
     Public Sub Pump(Optional ByVal milliseconds As Integer = 100)
         Dim until As Date = Now.AddMilliseconds(milliseconds)
