@@ -26,6 +26,7 @@ Public Class frmPrintParam
     Private Sub btnPreview_Click(sender As Object, e As EventArgs) Handles btnPreview.Click
         Dim frRpt As New frmReport
         frRpt.DONoRpt = Me.listDORpt
+        frRpt.ApproverRpt = frmReport.ApproverRpt
         ' The rate is passed as displayed, including any formatting applied on Leave.
         frRpt.TaxRateRpt = Me.txtRate.Text.Trim
         frRpt.CurrNameRpt = Me.lblCurrencyName.Text
