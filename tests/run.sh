@@ -13,7 +13,7 @@ dotnet build "$root/AC02SlsInv.slnx" -v q -nologo -clp:ErrorsOnly || exit 1
 dotnet build "$root/stubs/sqlserver" -c Release -v q -nologo -clp:ErrorsOnly || exit 1
 "$root/stubs/sqlserver/start.sh" >/dev/null || exit 1
 out="$root/tests/AC02SlsInv.Tests/bin/Debug/net48"
-cp "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/"* "$out/"
+cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/"* "$out/"
 (cd "$out" && MONO_IOMAP=all xvfb-run -a mono xunit.console.exe AC02SlsInv.Tests.dll -xml results.xml)
 "$root/stubs/sqlserver/stop.sh" >/dev/null 2>&1
 summary="$(grep -o '<assembly [^>]*>' "$out/results.xml" 2>/dev/null)"
