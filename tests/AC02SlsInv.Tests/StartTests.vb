@@ -23,6 +23,9 @@ Public Class StartTests
                 Assert.Equal(1, Query("SELECT UserID FROM SYS_LogUser_Detail WHERE UserID = 'ADMIN' AND ProgramID = 'AC02SlsInv' AND ExitTimestamp IS NULL").Rows.Count)
             End Sub)
         Assert.Equal(1, Query("SELECT UserID FROM SYS_LogUser_Detail WHERE UserID = 'ADMIN' AND ExitTimestamp IS NOT NULL").Rows.Count)
+        Query("UPDATE SYS_LogUser_Detail SET ExitTimestamp = GETDATE() - 1")
+        Run(Sub(search) Assert.Equal(1, Query("SELECT UserID FROM SYS_LogUser_Detail WHERE ExitTimestamp IS NULL").Rows.Count), reset:=False)
+        Assert.Equal(1, Query("SELECT UserID FROM SYS_LogUser_Detail").Rows.Count)
     End Sub
 
 End Class

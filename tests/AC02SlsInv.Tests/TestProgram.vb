@@ -75,8 +75,8 @@ Public Module TestProgram
     ''' Starts the program with the given arguments (a full-rights admin by default), runs the
     ''' steps on the search screen, then closes every screen. A failure in the steps fails the test.
     ''' </summary>
-    Public Sub Run(ByVal steps As Action(Of frmSearch), Optional ByVal args As String() = Nothing)
-        ResetData()
+    Public Sub Run(ByVal steps As Action(Of frmSearch), Optional ByVal args As String() = Nothing, Optional ByVal reset As Boolean = True)
+        If reset Then ResetData()
         Messages.Clear()
         Answers.Clear()
         DialogSteps.Clear()
