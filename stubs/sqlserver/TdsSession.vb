@@ -7,7 +7,6 @@ Imports Npgsql
 Public Class TdsSession
 
     Private Const PacketSize As Integer = 4096
-    Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
 
     Private ReadOnly client As TcpClient
     Private ReadOnly stream As NetworkStream
@@ -118,7 +117,7 @@ Public Class TdsSession
         postgres = New NpgsqlConnection(PostgresConnectionString)
         postgres.Open()
         reply.EnvChange(1, TokenWriter.BVarChar(database), TokenWriter.BVarChar("master"))
-        reply.EnvChange(7, TokenWriter.BVarByte(Collation), {0})
+        reply.EnvChange(7, TokenWriter.BVarByte(TokenWriter.Collation), {0})
         reply.EnvChange(4, TokenWriter.BVarChar(PacketSize.ToString), TokenWriter.BVarChar(PacketSize.ToString))
         reply.LoginAck()
         reply.Done(0, 0, 0, &HFD)

@@ -5,7 +5,7 @@ Imports Npgsql
 Public Class TokenWriter
 
     Private ReadOnly buffer As New MemoryStream
-    Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
+    Public Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
 
     Public Function ToArray() As Byte()
         Return buffer.ToArray()

@@ -166,13 +166,4 @@ Public Module TestProgram
         Handle(dialog, "dgvDetail_CellClick", New DataGridViewCellEventArgs(0, row))
     End Sub
 
-    ''' <summary>Lets the screen handle what is queued (timers, dialogs) for a moment.</summary>
-    Public Sub Pump(Optional ByVal milliseconds As Integer = 100)
-        Dim until As Date = Now.AddMilliseconds(milliseconds)
-        Do While Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-    End Sub
-
 End Module
