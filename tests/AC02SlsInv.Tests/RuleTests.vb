@@ -161,7 +161,10 @@ Public Class RuleTests
                 Assert.Equal("010.000-26.00000001", Scalar("SELECT FPNo FROM ACT_SlsInv WHERE InvoiceNo = 'INV-0200'"))
                 Assert.Equal(1, Scalar("SELECT InvSeqNo FROM ACT_SlsInv_Detail WHERE InvoiceNo = 'INV-0200'"))
 
-                entry = NewInvoice(search, "C002")
+                entry.btnNew.PerformClick()
+                entry.CbCustomer.SelectedValue = "C002"
+                Handle(entry, "CbCustomer_SelectionChangeCommitted")
+                Handle(entry, "CbCustomer_Validated")
                 AddLines(entry, "DC003")
                 entry.btnSave.PerformClick()
                 Assert.Equal("070.000-26.00000002", entry.txtInvoiceNo.Text)
