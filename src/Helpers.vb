@@ -105,9 +105,7 @@ Module Helpers
 
             DAL.SetServerName(serverInstance)
 
-            With frmSearch
-                .ShowDialog()
-            End With
+            Application.Run(frmSearch)
 
         End If
     End Sub

@@ -53,6 +53,7 @@ Public Class frmSearch
 
                 frmEntry.CbPostPeriod.Select()
                 frmEntry.SetDisableHeader()
+                validateForm = True
             End If
         End If
     End Sub

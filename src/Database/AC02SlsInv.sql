@@ -237,8 +237,8 @@ END
 GO
 CREATE FUNCTION dbo.fsecuredate(@ProgramID varchar(30), @Date varchar(10)) RETURNS varchar(1) AS
 BEGIN
-    RETURN (SELECT CASE WHEN COUNT(*) > 0 THEN 'Y' ELSE 'N' END FROM dbo.SYS_Period
-        WHERE ProgramID = @ProgramID AND OpenFlag = 'Y'
+    RETURN (SELECT CASE WHEN COUNT(*) > 0 THEN 'N' ELSE 'Y' END FROM dbo.SYS_Period
+        WHERE ProgramID = @ProgramID AND OpenFlag = 'N'
         AND Period = CAST(YEAR(CAST(@Date AS datetime)) * 100 + MONTH(CAST(@Date AS datetime)) AS varchar(6)))
 END
 GO

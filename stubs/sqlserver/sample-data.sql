@@ -28,40 +28,40 @@ INSERT INTO dbo.MST_Lookup_Detail (TableID, Code, Name, Dummy1, Dummy2, Status) 
 ('MST_Approver', 'APV', 'APPROVED BY', 'Budi Santoso', 'INVOICE', 'Y');
 INSERT INTO dbo.DLV_DO (DONo) VALUES ('DO001'), ('DO002'), ('DO003'), ('DO004'), ('DO005'), ('DO006'), ('DO007');
 INSERT INTO dbo.DLV_DO_Detail (DONo, SOSeqNo) VALUES ('DO001', 1), ('DO002', 1), ('DO003', 1), ('DO004', 1), ('DO005', 1), ('DO006', 1), ('DO007', 1);
-INSERT INTO dbo.SLS_Order (SONo, SODate) VALUES ('SO001', GETDATE() - 20), ('SO002', GETDATE() - 18), ('SO003', GETDATE() - 15);
+INSERT INTO dbo.SLS_Order (SONo, SODate) VALUES ('SO001', CAST(GETDATE() - 20 AS date)), ('SO002', CAST(GETDATE() - 18 AS date)), ('SO003', CAST(GETDATE() - 15 AS date));
 INSERT INTO dbo.SLS_Scrap (SONo, CurrencyCode) VALUES ('SO002', 'IDR');
 INSERT INTO dbo.SLS_Scrap_Detail (SONo, SOSeqNo, UOM) VALUES ('SO002', 1, 'PCS');
 -- Delivery charges: DC001 has two lines; DC005 is in USD for an IDR customer; DC006 and DC007 are on the sample invoices.
 INSERT INTO dbo.ACT_DC (DCNo, DONo, DODate, CustPONo, CustomerCode, LocationCode, PlantCode, HandlingClassCode, NextProcess, NextDocNo, Status, EntUserID, EntTimestamp) VALUES
-('DC001', 'DO001', GETDATE() - 5, 'PO-101', 'C001', 'L01', 'P01', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 5),
-('DC002', 'DO002', GETDATE() - 4, 'PO-102', 'C001', 'L01', 'P01', 'H02', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 4),
-('DC003', 'DO003', GETDATE() - 3, 'PO-201', 'C002', 'L02', 'P02', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 3),
-('DC004', 'DO004', GETDATE() - 3, 'PO-301', 'C003', 'L01', 'P01', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 3),
-('DC005', 'DO005', GETDATE() - 2, 'PO-103', 'C001', 'L02', 'P02', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 2),
-('DC006', 'DO006', GETDATE() - 8, 'PO-100', 'C001', 'L01', 'P01', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 8),
-('DC007', 'DO007', GETDATE() - 30, 'PO-200', 'C002', 'L02', 'P02', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 30);
+('DC001', 'DO001', CAST(GETDATE() - 5 AS date), 'PO-101', 'C001', 'L01', 'P01', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 5),
+('DC002', 'DO002', CAST(GETDATE() - 4 AS date), 'PO-102', 'C001', 'L01', 'P01', 'H02', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 4),
+('DC003', 'DO003', CAST(GETDATE() - 3 AS date), 'PO-201', 'C002', 'L02', 'P02', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 3),
+('DC004', 'DO004', CAST(GETDATE() - 3 AS date), 'PO-301', 'C003', 'L01', 'P01', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 3),
+('DC005', 'DO005', CAST(GETDATE() - 2 AS date), 'PO-103', 'C001', 'L02', 'P02', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 2),
+('DC006', 'DO006', CAST(GETDATE() - 8 AS date), 'PO-100', 'C001', 'L01', 'P01', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 8),
+('DC007', 'DO007', CAST(GETDATE() - 30 AS date), 'PO-200', 'C002', 'L02', 'P02', 'H01', NULL, NULL, 'Y', 'ADMIN', GETDATE() - 30);
 INSERT INTO dbo.ACT_DC_Detail (DCNo, DCSeqNo, CommercialFlag, TaxCode, FacilityCode, SONo, SODate, CommodityCode, SpecificationCode, OrderSpec, CoatingCode, Oiling,
     Thick, Width, Length1, Length2, ProductNo, PartNo, PartName, Model, UOM, [Case], Qty, Weight, CurrencyCode, Price, Amount, NextProcess, Status) VALUES
-('DC001', 1, 'C', 'PPN', 'F1', 'SO001', GETDATE() - 20, 'CM1', 'SPCC', 'SPHC', 'ZN', 'Y', 0.8, 1219, 2438, 0, 'PR-01', 'PN-01', 'Roof Panel', 'M1', 'KG', 2, 100, 1000, 'IDR', 5000, 500000, NULL, 'Y'),
-('DC001', 2, 'C', 'PPN', 'F1', 'SO001', GETDATE() - 20, 'CM1', 'SPCC', NULL, 'ZN', 'Y', 1.2, 914, 1829, 0, 'PR-02', 'PN-02', 'Door Panel', 'M1', 'KG', 1, 50, 600, 'IDR', 10000, 500000, NULL, 'Y'),
-('DC002', 1, 'C', 'PPN', 'F1', 'SO002', GETDATE() - 18, 'CM1', 'SPHC', NULL, NULL, 'N', 2.0, 1000, 2000, 0, 'PR-03', 'PN-03', 'Frame', 'M2', NULL, 3, 30, 900, 'IDR', 20000, 600000, NULL, 'Y'),
-('DC003', 1, 'C', 'PPN', 'F2', 'SO003', GETDATE() - 15, 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.6, 1200, 2400, 0, 'PR-04', 'PN-04', 'Cover', 'M3', 'KG', 1, 40, 400, 'USD', 25, 1000, NULL, 'Y'),
-('DC004', 1, 'C', 'PPN', 'F1', 'SO001', GETDATE() - 20, 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.8, 1219, 2438, 0, 'PR-05', 'PN-05', 'Bracket', 'M1', 'KG', 1, 20, 200, 'IDR', 15000, 300000, NULL, 'Y'),
-('DC005', 1, 'C', 'PPN', 'F1', 'SO001', GETDATE() - 20, 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.8, 1219, 2438, 0, 'PR-06', 'PN-06', 'Export Panel', 'M1', 'KG', 1, 10, 100, 'USD', 30, 300, NULL, 'Y'),
-('DC006', 1, 'C', 'PPN', 'F1', 'SO001', GETDATE() - 20, 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.8, 1219, 2438, 0, 'PR-01', 'PN-01', 'Roof Panel', 'M1', 'KG', 2, 80, 800, 'IDR', 5000, 400000, 'AC02SlsInv', 'Y'),
-('DC007', 1, 'C', 'PPN', 'F2', 'SO003', GETDATE() - 15, 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.6, 1200, 2400, 0, 'PR-04', 'PN-04', 'Cover', 'M3', 'KG', 1, 20, 200, 'USD', 25, 500, 'AC02SlsInv', 'Y');
+('DC001', 1, 'C', 'PPN', 'F1', 'SO001', CAST(GETDATE() - 20 AS date), 'CM1', 'SPCC', 'SPHC', 'ZN', 'Y', 0.8, 1219, 2438, 0, 'PR-01', 'PN-01', 'Roof Panel', 'M1', 'KG', 2, 100, 1000, 'IDR', 5000, 500000, NULL, 'Y'),
+('DC001', 2, 'C', 'PPN', 'F1', 'SO001', CAST(GETDATE() - 20 AS date), 'CM1', 'SPCC', NULL, 'ZN', 'Y', 1.2, 914, 1829, 0, 'PR-02', 'PN-02', 'Door Panel', 'M1', 'KG', 1, 50, 600, 'IDR', 10000, 500000, NULL, 'Y'),
+('DC002', 1, 'C', 'PPN', 'F1', 'SO002', CAST(GETDATE() - 18 AS date), 'CM1', 'SPHC', NULL, NULL, 'N', 2.0, 1000, 2000, 0, 'PR-03', 'PN-03', 'Frame', 'M2', NULL, 3, 30, 900, 'IDR', 20000, 600000, NULL, 'Y'),
+('DC003', 1, 'C', 'PPN', 'F2', 'SO003', CAST(GETDATE() - 15 AS date), 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.6, 1200, 2400, 0, 'PR-04', 'PN-04', 'Cover', 'M3', 'KG', 1, 40, 400, 'USD', 25, 1000, NULL, 'Y'),
+('DC004', 1, 'C', 'PPN', 'F1', 'SO001', CAST(GETDATE() - 20 AS date), 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.8, 1219, 2438, 0, 'PR-05', 'PN-05', 'Bracket', 'M1', 'KG', 1, 20, 200, 'IDR', 15000, 300000, NULL, 'Y'),
+('DC005', 1, 'C', 'PPN', 'F1', 'SO001', CAST(GETDATE() - 20 AS date), 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.8, 1219, 2438, 0, 'PR-06', 'PN-06', 'Export Panel', 'M1', 'KG', 1, 10, 100, 'USD', 30, 300, NULL, 'Y'),
+('DC006', 1, 'C', 'PPN', 'F1', 'SO001', CAST(GETDATE() - 20 AS date), 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.8, 1219, 2438, 0, 'PR-01', 'PN-01', 'Roof Panel', 'M1', 'KG', 2, 80, 800, 'IDR', 5000, 400000, 'AC02SlsInv', 'Y'),
+('DC007', 1, 'C', 'PPN', 'F2', 'SO003', CAST(GETDATE() - 15 AS date), 'CM1', 'SPCC', NULL, 'ZN', 'Y', 0.6, 1200, 2400, 0, 'PR-04', 'PN-04', 'Cover', 'M3', 'KG', 1, 20, 200, 'USD', 25, 500, 'AC02SlsInv', 'Y');
 -- Two saved invoices: INV-0001 (IDR, this month) and INV-0002 (USD, last month, already receipted).
 INSERT INTO dbo.ACT_SlsInv (PostPer, InvoiceNo, FPNo, InvoiceDate, CustomerCode, CustomerName, Address1, Address2, Address3, Address4, City, Province, PostalCode, Country,
     Telephone, Fax, Contact, CurrencyCode, DueDate, TaxRate, ExchangeRate, TotalCase, TotalQty, TotalWeight, InvoiceAmount, Discount, DP, VAT, TotalAmount, Status, EntUserID, EntTimestamp) VALUES
-(CAST(YEAR(GETDATE()) * 100 + MONTH(GETDATE()) AS varchar(6)), 'INV-0001', '010.000-25.00000101', GETDATE(), 'C001', 'PT Maju Jaya', 'Jl. Industri 1', 'Kawasan MM2100', NULL, NULL,
-    'Bekasi', 'Jawa Barat', '17520', 'Indonesia', '021-8980001', '021-8980002', 'Andi', 'IDR', GETDATE() + 30, 1, 1, 2, 80, 800, 400000, 0, 0, 40000, 440000, 'Y', 'ADMIN', GETDATE()),
-(CAST(YEAR(GETDATE() - DAY(GETDATE())) * 100 + MONTH(GETDATE() - DAY(GETDATE())) AS varchar(6)), 'INV-0002', '070.000-25.00000102', GETDATE() - DAY(GETDATE()), 'C002', 'PT Sinar Baja',
-    'Jl. Rungkut 7', NULL, NULL, NULL, 'Surabaya', 'Jawa Timur', '60293', 'Indonesia', '031-8700001', NULL, 'Sari', 'USD', GETDATE() - DAY(GETDATE()) + 30, 15600, 15500, 1, 20, 200, 500, 0, 0, 0, 500, 'Y', 'ADMIN', GETDATE() - 20);
+(CAST(YEAR(GETDATE()) * 100 + MONTH(GETDATE()) AS varchar(6)), 'INV-0001', '010.000-25.00000101', CAST(GETDATE() AS date), 'C001', 'PT Maju Jaya', 'Jl. Industri 1', 'Kawasan MM2100', NULL, NULL,
+    'Bekasi', 'Jawa Barat', '17520', 'Indonesia', '021-8980001', '021-8980002', 'Andi', 'IDR', CAST(GETDATE() + 30 AS date), 1, 1, 2, 80, 800, 400000, 0, 0, 40000, 440000, 'Y', 'ADMIN', GETDATE()),
+(CAST(YEAR(GETDATE() - DAY(GETDATE())) * 100 + MONTH(GETDATE() - DAY(GETDATE())) AS varchar(6)), 'INV-0002', '070.000-25.00000102', CAST(GETDATE() - DAY(GETDATE()) AS date), 'C002', 'PT Sinar Baja',
+    'Jl. Rungkut 7', NULL, NULL, NULL, 'Surabaya', 'Jawa Timur', '60293', 'Indonesia', '031-8700001', NULL, 'Sari', 'USD', CAST(GETDATE() - DAY(GETDATE()) + 30 AS date), 15600, 15500, 1, 20, 200, 500, 0, 0, 0, 500, 'Y', 'ADMIN', GETDATE() - 20);
 INSERT INTO dbo.ACT_SlsInv_Detail (InvoiceNo, InvSeqNo, HandlingClassCode, DCNo, DCSeqNo, DONo, DODate, CommercialFlag, TaxCode, FacilityCode, CustPONo, SONo, CustomerCode, CustomerSection,
     SODate, LocationCode, PlantCode, CommodityCode, SpecificationCode, OrderSpec, CoatingCode, Oiling, Thick, Width, Length1, Length2, ProductNo, PartNo, PartName, Model, UOM,
     [Case], Qty, Weight, Price, Amount, Status, EntUserID, EntTimestamp) VALUES
-('INV-0001', 1, 'H01', 'DC006', 1, 'DO006', GETDATE() - 8, 'C', 'PPN', 'F1', 'PO-100', 'SO001', 'C001', 'S1', GETDATE() - 20, 'L01', 'P01', 'CM1', 'SPCC', NULL, 'ZN', 'Y',
+('INV-0001', 1, 'H01', 'DC006', 1, 'DO006', CAST(GETDATE() - 8 AS date), 'C', 'PPN', 'F1', 'PO-100', 'SO001', 'C001', 'S1', CAST(GETDATE() - 20 AS date), 'L01', 'P01', 'CM1', 'SPCC', NULL, 'ZN', 'Y',
     0.8, 1219, 2438, 0, 'PR-01', 'PN-01', 'Roof Panel', 'M1', 'KG', 2, 80, 800, 5000, 400000, 'Y', 'ADMIN', GETDATE()),
-('INV-0002', 1, 'H01', 'DC007', 1, 'DO007', GETDATE() - 30, 'C', 'PPN', 'F2', 'PO-200', 'SO003', 'C002', 'S2', GETDATE() - 15, 'L02', 'P02', 'CM1', 'SPCC', NULL, 'ZN', 'Y',
+('INV-0002', 1, 'H01', 'DC007', 1, 'DO007', CAST(GETDATE() - 30 AS date), 'C', 'PPN', 'F2', 'PO-200', 'SO003', 'C002', 'S2', CAST(GETDATE() - 15 AS date), 'L02', 'P02', 'CM1', 'SPCC', NULL, 'ZN', 'Y',
     0.6, 1200, 2400, 0, 'PR-04', 'PN-04', 'Cover', 'M3', 'KG', 1, 20, 200, 25, 500, 'Y', 'ADMIN', GETDATE() - 20);
 INSERT INTO dbo.ACT_KWT_Detail (KWTNo, InvoiceNo, Status) VALUES ('KWT-0001', 'INV-0002', 'Y');

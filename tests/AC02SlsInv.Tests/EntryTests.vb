@@ -102,6 +102,10 @@ Public Class EntryTests
 
                 DialogSteps.Enqueue(Sub(form)
                                         Dim dialog As frmAddDetail = form
+                                        dialog.mtbDODateFrom.Text = Now.AddDays(-3).ToString("ddMMyyyy")
+                                        dialog.mtbDODateTo.Text = Now.AddDays(-3).ToString("ddMMyyyy")
+                                        dialog.btnFind.PerformClick()
+                                        Assert.Equal({"DC004"}, dialog.dgvDetail.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colDlvChargeNo").Value)))
                                         dialog.mtbDODateFrom.Text = Now.AddDays(5).ToString("ddMMyyyy")
                                         dialog.btnFind.PerformClick()
                                         Assert.Equal("I001 - Data not found.", LastMessage())
@@ -170,6 +174,9 @@ Public Class EntryTests
                 Assert.Equal(100000D, CDec(saved.Rows(0)("VAT")))
                 Assert.Equal("ADMIN", saved.Rows(0)("EntUserID"))
                 Assert.Equal(2, Query("SELECT DCSeqNo FROM ACT_DC_Detail WHERE DCNo = 'DC001' AND NextProcess IS NOT NULL").Rows.Count)
+
+                entry = NewInvoice(search, "C001")
+                Assert.Equal(Now.AddDays(30).ToString("dd'/'MM'/'yyyy"), entry.mtDueDate.Text)
             End Sub)
     End Sub
 

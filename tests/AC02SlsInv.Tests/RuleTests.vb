@@ -45,6 +45,8 @@ Public Class RuleTests
                 Assert.Equal("W006 - The date lies in a closed period.", LastMessage())
                 box.Text = Now.ToString("ddMMyyyy")
                 Assert.True(validateDateFormat(box, "Date"))
+                box.Text = Now.AddMonths(2).ToString("ddMMyyyy")
+                Assert.True(validateDateFormat(box, "Date"))
                 stateEntry = stateSearch
             End Sub)
     End Sub

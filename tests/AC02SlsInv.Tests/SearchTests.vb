@@ -42,6 +42,14 @@ Public Class SearchTests
                 Assert.Equal("Active", row.Cells("colStatus").Value)
 
                 search.txtInvoiceNo.Text = ""
+                search.mtInvDateFrom.Text = Now.ToString("ddMMyyyy")
+                search.mtInvDateTo.Text = Now.ToString("ddMMyyyy")
+                search.btnSearch.PerformClick()
+                Assert.Equal("INV-0001", search.dgvSearch.Rows(0).Cells("colInvoiceNo").Value)
+                search.mtInvDateFrom.Text = ""
+                search.mtInvDateTo.Text = ""
+
+                search.txtInvoiceNo.Text = ""
                 search.CbCurrency.SelectedValue = "USD"
                 search.btnSearch.PerformClick()
                 Assert.Equal("INV-0002", search.dgvSearch.Rows(0).Cells("colInvoiceNo").Value)

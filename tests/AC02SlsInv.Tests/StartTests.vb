@@ -15,6 +15,7 @@ Public Class StartTests
     <Fact>
     Public Sub J2_StartOpensSearchWithListsAndWritesTheAccessLog()
         Run(Sub(search)
+                Assert.False(search.Modal)
                 Assert.Equal("Administrator", search.lblUsername.Text)
                 Assert.True(search.CbPostPeriod.Items.Count >= 3)
                 Assert.Equal(3, search.CbCustomer.Items.Count)
