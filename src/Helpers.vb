@@ -601,9 +601,9 @@ Module Helpers
 
     Function getName(ByVal val As String)
         Dim n As Integer = val.Split("-").Count()
-        ' Text without a dash returns "".
+        ' Text without a dash returns "". Otherwise the name is all that follows the first dash.
         If n > 1 Then
-            val = val.Split(" ").GetValue(1)
+            val = val.Substring(val.IndexOf("-") + 1)
             val = val.Trim
             Return val
         Else
@@ -752,7 +752,8 @@ Module Helpers
     ''' <summary>
     ''' Cuts the code out of "code - name" text. With two or more dashes it keeps the first two
     ''' dash-separated parts joined by "-", so "A - B - C" gives "A-B". With one dash it keeps the
-    ''' text up to one character before the dash, so "AB - X" gives "AB".
+    ''' text up to one character before the dash, so "AB - X" gives "AB". Text with no dash is all
+    ''' code.
     ''' </summary>
     Function fSubString(ByVal field As String) As String
         Dim num As Integer = ((field.Trim.Split("-").Length) - 1)
@@ -773,6 +774,8 @@ Module Helpers
             Next
 
             Return str
+        ElseIf num = 0 Then
+            Return field.Trim
         Else
             ' The index is taken on the trimmed text but applied to the untrimmed text, so callers
             ' pass text that is already trimmed.
@@ -782,15 +785,15 @@ Module Helpers
 
     ''' <summary>
     ''' The arguments are late-bound controls. Text containing '/' is treated as a date, and its
-    ''' first three '/'-separated parts must each be non-empty. The result is also left in the
-    ''' shared flgVal.
+    ''' first three '/'-separated parts must each be there and non-empty. The result is also left
+    ''' in the shared flgVal.
     ''' </summary>
     Function validateMandatory(ByVal textFieldName, ByVal strName) As Boolean
         Dim a As String = "/"
         Dim b As String = textFieldName.Text
         If b.IndexOf(a) > -1 Then
             Dim strSplit As String() = textFieldName.Text.Split("/")
-            If strSplit(0) = Nothing Or strSplit(1) = Nothing Or strSplit(2) = Nothing Then
+            If strSplit.Length < 3 OrElse strSplit(0) = Nothing OrElse strSplit(1) = Nothing OrElse strSplit(2) = Nothing Then
                 ShowMessageBox("MANDATORY", strName, "")
                 textFieldName.Focus()
                 flgVal = False
@@ -839,7 +842,7 @@ Module Helpers
                 Return True
             ElseIf Words(2) = String.Empty Then
                 Return True
-            ElseIf Words(0) > 31 Or Words(1) > 12 Then
+            ElseIf Not DateTime.TryParseExact(dateText, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, Nothing) Then
                 ShowMessageBox("INVALIDDATE", strName, "")
                 textFieldName.Clear()
                 textFieldName.Focus()
@@ -881,8 +884,7 @@ Module Helpers
                 If digit > 0 Then
                     Dim test As Double
                     Double.TryParse(textFieldName.Text, test)
-                    test = test.ToString("N" + digit.ToString())
-                    textFieldName.Text = test
+                    textFieldName.Text = test.ToString("N" + digit.ToString())
                 End If
                 flgVal = True
             Else

@@ -139,8 +139,9 @@ Public Class frmAddDetail
         ' Only header and detail lines with status 'Y' are listed, and only detail lines with no
         ' NextProcess yet. The customer is matched by name text, so any customer whose name
         ' contains the entry screen's text is included. When the detail has no UOM, the UOM from
-        ' the scrap detail of the same sales order is shown instead. Quotes are doubled so the
-        ' value stays inside the SQL string literal.
+        ' the scrap detail of the same sales order is shown instead, one UOM over all lines of its
+        ' DO, so the charge line is listed once. Quotes are doubled so the value stays inside the
+        ' SQL string literal.
         strSQL = "SELECT DISTINCT 
                         a.HandlingClassCode + ' - ' + f.HandlingClassName as HandlingClass,
 			            a.DCNo,
@@ -173,7 +174,9 @@ Public Class frmAddDetail
 			            b.PartNo,
 			            b.PartName,
 			            b.Model,
-		                CASE WHEN b.UOM IS NULL THEN q.UOM + ' - ' + t.Name
+		                CASE WHEN b.UOM IS NULL THEN (SELECT MIN(q.UOM + ' - ' + t.Name) FROM DLV_DO_Detail dod
+							LEFT JOIN SLS_Scrap_Detail q ON b.SONo = q.SONo AND dod.SOSeqNo=q.SOSeqNo
+							LEFT JOIN MST_Lookup_Detail t ON q.UOM=t.Code AND t.TableID='MST_UOM' WHERE dod.DONo = a.DONo)
 							ELSE b.UOM + ' - ' + k.Name
 						END as UOMCode,
 			            --b.UOM + ' - ' + k.Name as UOMCode,
@@ -194,7 +197,6 @@ Public Class frmAddDetail
 				        FROM ACT_DC a
 				        JOIN ACT_DC_Detail b on a.DCNo = b.DCNo
 				        LEFT JOIN DLV_DO do on a.DONo=do.DONo
-				        LEFT JOIN DLV_DO_Detail dod on a.DONo=dod.DONo
 				        LEFT JOIN SLS_Order so on b.SONo=so.SONo
 				        LEFT JOIN MST_Location c on a.LocationCode = c.LocationCode 
 				        LEFT JOIN MST_Plant d on a.PlantCode = d.PlantCode 
@@ -205,10 +207,8 @@ Public Class frmAddDetail
 				        LEFT JOIN MST_Coating i on b.CoatingCode = i.CoatingCode 
 				        LEFT JOIN MST_Specification j on b.OrderSpec = j.SpecificationCode 
 				        LEFT JOIN MST_Lookup_Detail k on b.UOM = k.Code AND k.TableID = 'MST_UOM'
-	                    LEFT JOIN SLS_Scrap_Detail q ON b.SONo = q.SONo AND dod.SOSeqNo=q.SOSeqNo
                         LEFT JOIN SLS_Scrap r On b.SONo = r.SONo
 						LEFT JOIN MST_Currency s ON r.CurrencyCode = s.CurrencyCode   
-	                    LEFT JOIN MST_Lookup_Detail t ON q.UOM=t.Code AND t.TableID='MST_UOM'
                         WHERE a.Status='Y' AND b.Status='Y' AND b.NextProcess IS NULL AND e.CustomerName LIKE '%" & Replace(strCustomerName, "'", "''") & "%' "
 
         ' Limits results to the currency already used on the invoice or already ticked.
@@ -582,13 +582,11 @@ Public Class frmAddDetail
     End Sub
 
     Private Sub dgvDetail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvDetail.KeyDown
-        ' Space toggles only the current row. It does not do the currency check or the same-charge
-        ' grouping that a click does.
+        ' Space ticks or unticks the current row as a click in the tick column does, with the same
+        ' currency check and same-charge grouping.
         If e.KeyCode = Keys.Space Then
-            If dgvDetail.CurrentRow.Cells(0).Value = True Then
-                dgvDetail.CurrentRow.Cells(0).Value = False
-            Else
-                dgvDetail.CurrentRow.Cells(0).Value = True
+            If Not IsNothing(dgvDetail.CurrentRow) Then
+                dgvDetail_CellClick(sender, New DataGridViewCellEventArgs(0, dgvDetail.CurrentRow.Index))
             End If
 
         ElseIf e.KeyCode = Keys.Enter Then
@@ -602,8 +600,8 @@ Public Class frmAddDetail
 
         ' Only a click on the tick column acts. Ticking a row ticks every row with the same charge
         ' number, and unticking one unticks them all. A charge is therefore taken or left as a
-        ' whole.
-        If dgvDetail.CurrentCell.ColumnIndex = 0 Then
+        ' whole. A click on a column header acts on no row.
+        If e.ColumnIndex = 0 And e.RowIndex >= 0 Then
             If dgvDetail.CurrentRow.Cells(0).Value = False Then
                 ' The first ticked row fixes the currency when none is chosen yet. After that,
                 ' rows in any other currency are refused with a message. This keeps the lines
@@ -623,6 +621,8 @@ Public Class frmAddDetail
                 selectedDC = dgvDetail.CurrentRow.Cells("colDlvChargeNo").Value.ToString
                 UncheckedSameDC(selectedDC)
                 dgvDetail.CurrentRow.Cells(0).Value = False
+                ' Once nothing is ticked on an invoice with no currency, the next tick fixes it again.
+                If IsNothing(frmEntry.CbCurrency.SelectedValue) And Not dgvDetail.Rows.Cast(Of DataGridViewRow).Any(Function(r) r.Cells(0).Value = True) Then currencySelected = ""
             End If
 
 

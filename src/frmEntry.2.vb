@@ -551,7 +551,7 @@ Partial Public Class frmEntry
     End Sub
     Private Sub txtInvoiceNo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtInvoiceNo.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If Not IsNothing(txtInvoiceNo.Text) Then
+            If txtInvoiceNo.Text <> "" Then
                 ' When editing a saved invoice, Enter skips the first tax-invoice part and goes
                 ' straight to the second.
                 If InvoiceNumber <> "" And stateEntry = stateEdit Then
@@ -567,7 +567,7 @@ Partial Public Class frmEntry
     End Sub
     Private Sub txtFPNo1_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtFPNo1.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If Not IsNothing(txtFPNo1.Text) Then
+            If txtFPNo1.Text <> "" Then
                 HitungTotalDetail()
                 FpNumber2TextBox.Select()
             Else

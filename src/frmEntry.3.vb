@@ -132,6 +132,7 @@ Partial Public Class frmEntry
                 dt = Nothing
                 transaction.Rollback()
             End Try
+            Connection.Close()
 
             'save detail
             Dim myseqno, myHndClass, myTAXCode, myDlvChargeNo, myDCSeqNo, myFacilityCode, myCustPONo, mySONo, myDONo, myDlvOrderDate, myCommercialFlag,
@@ -283,7 +284,7 @@ Partial Public Class frmEntry
                         mySpecCd = GridDetail.Rows(i).Cells("colSpecCd").Value.ToString
                         myCustSpecCd = GridDetail.Rows(i).Cells("colCustSpecCd").Value.ToString
                         myCoating = CStr(getCode(GridDetail.Rows(i).Cells("colCoating").Value.ToString))
-                        myOiling = CStr(GridDetail.Rows(i).Cells("colOiling").Value.ToString)
+                        myOiling = CStr(GridDetail.Rows(i).Cells("colOiling").Value.ToString.Replace(",", ""))
                         myThick = CStr(GridDetail.Rows(i).Cells("colThick").Value.ToString.Replace(",", ""))
                         myWidth = CStr(GridDetail.Rows(i).Cells("colWidth").Value.ToString.Replace(",", ""))
                         myLen1 = CStr(GridDetail.Rows(i).Cells("colLength1").Value.ToString.Replace(",", ""))
@@ -296,10 +297,10 @@ Partial Public Class frmEntry
                         myCase = GridDetail.Rows(i).Cells("colCase").Value.ToString
                         myQty = FormattingNoDecimalValue(GridDetail.Rows(i).Cells("colQty").Value.ToString.Replace(",", ""), False, False)
                         myWeight = FormattingNoDecimalValue(GridDetail.Rows(i).Cells("colWeight").Value.ToString.Replace(",", ""), False, False)
-                        myUnitPrice = FormattingNoDecimalValue(GridDetail.Rows(i).Cells("colUnitPrice").Value.ToString.Replace(",", ""), False, False)
-                        myAmount = FormattingNoDecimalValue(GridDetail.Rows(i).Cells("colAmount").Value.ToString.Replace(",", ""), False, False)
+                        myUnitPrice = CStr(GridDetail.Rows(i).Cells("colUnitPrice").Value.ToString.Replace(",", ""))
+                        myAmount = CStr(GridDetail.Rows(i).Cells("colAmount").Value.ToString.Replace(",", ""))
 
-                        smsg = SalesInvoice.saveInvoiceDetail(InvoiceNo, myseqno, myHndClass, myDlvChargeNo, myDCSeqNo, myDONo, myDlvOrderDate, myCommercialFlag, myTAXCode, myFacilityCode, myCustPONo, mySONo, myCustomerNo, myCustSectionNo, mySODate,
+                        smsg = SalesInvoice.saveInvoiceDetail(InvoiceNumber, myseqno, myHndClass, myDlvChargeNo, myDCSeqNo, myDONo, myDlvOrderDate, myCommercialFlag, myTAXCode, myFacilityCode, myCustPONo, mySONo, myCustomerNo, myCustSectionNo, mySODate,
                             myLocation, myPlant, myCommodity, mySpecCd, myCustSpecCd, myCoating, myOiling, myThick, myWidth, myLen1, myLen2, myProdNo, myPartNo, myPartName, myModel, myUOM, myCase, myQty, myWeight, myUnitPrice, myAmount, strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName.ToString)
 
                     End If

@@ -257,10 +257,9 @@ Partial Public Class frmEntry
                 End If
             End If
 
-            ' The trimmed text of an empty date mask is "/  /". The due date is worked out only
-            ' when an invoice date has been typed.
-            If Not IsNothing(CbCustomer.SelectedValue) And mtInvDate.Text.Trim <> "/  /" Then
-                Dim d As DateTime = DateTime.ParseExact(mtInvDate.Text, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo)
+            ' The due date is worked out only when the invoice date holds a whole, real date.
+            Dim d As DateTime
+            If Not IsNothing(CbCustomer.SelectedValue) And DateTime.TryParseExact(mtInvDate.Text, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo, System.Globalization.DateTimeStyles.None, d) Then
                 Dim newdate As DateTime
                 Dim creditTerm As Decimal = 0
                 creditTerm = getDueDateByCustomerCd(CbCustomer.SelectedValue)
@@ -287,8 +286,8 @@ Partial Public Class frmEntry
                     End If
                 End If
 
-                If Not IsNothing(CbCustomer.SelectedValue) And mtInvDate.Text.Trim <> "/  /" Then
-                    Dim d As DateTime = DateTime.ParseExact(mtInvDate.Text, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo)
+                Dim d As DateTime
+                If Not IsNothing(CbCustomer.SelectedValue) And DateTime.TryParseExact(mtInvDate.Text, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo, System.Globalization.DateTimeStyles.None, d) Then
                     Dim newdate As DateTime
                     Dim creditTerm As Decimal = 0
                     creditTerm = getDueDateByCustomerCd(CbCustomer.SelectedValue)

@@ -10,8 +10,8 @@ Partial Public Class frmEntry
     End Sub
 
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
-        ' Lines cannot be added before a customer is chosen.
-        If cmbCustomerName.Text.Trim().Length <= 0 Then
+        ' Lines cannot be added before a customer is chosen, by its code as well as its name.
+        If cmbCustomerName.Text.Trim().Length <= 0 Or CbCustomer.Text.Trim() = "" Then
             Call ShowMessageBox("MANDATORY", "Customer", "")
             CbCustomer.Select()
             Exit Sub
@@ -416,7 +416,7 @@ Partial Public Class frmEntry
         If decSubAmount > 0 Then
             Dim VATFlag As String = ""
             If txtFPNo1.Text.Trim.Length > 0 Then
-                VATFlag = txtFPNo1.Text.Substring(0, 3)
+                VATFlag = Strings.Left(txtFPNo1.Text, 3)
             End If
 
             ' An unset includeVAT is treated as "Y", so VAT applies unless it is switched off

@@ -36,16 +36,17 @@ Public Class frmPrintParam
     End Sub
 
     Public Function GetExchangeRate(currency As String) As Decimal
-        ' Stays 1 when there is no matching row or the rate is null or empty.
+        ' The tax rate of the row in force today. Stays 1 when there is no matching row or the rate
+        ' is null or empty.
         Dim rate As Decimal = 1
         ' The newest rate whose StartDate is not in the future comes first, so only row 0 is read.
         ' Quotes are doubled so a code containing ' stays inside the string literal.
         Dim sql As String = "SELECT ExchangeRate, TaxRate FROM MST_Exchange_Rate WHERE CurrencyCode='" & Replace(currency, "'", "''") & "' AND StartDate <= GETDATE() ORDER BY StartDate DESC"
         Dim dt As DataTable = DAL.GetDataTable(sql)
         If dt.Rows.Count > 0 Then
-            If Not IsDBNull(dt.Rows(0)("ExchangeRate")) Then
-                If dt.Rows(0)("ExchangeRate").ToString <> "" Then
-                    rate = CType(dt.Rows(0)("ExchangeRate").ToString.Trim, Decimal)
+            If Not IsDBNull(dt.Rows(0)("TaxRate")) Then
+                If dt.Rows(0)("TaxRate").ToString <> "" Then
+                    rate = CType(dt.Rows(0)("TaxRate").ToString.Trim, Decimal)
                 End If
             End If
         End If

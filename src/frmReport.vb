@@ -39,4 +39,12 @@ Public Class frmReport
             crViewer.Show()
         End If
     End Sub
+
+    Private Sub frmReport_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' The loaded report is closed and released with its form, so report jobs do not pile up.
+        If Not IsNothing(crViewer.ReportSource) Then
+            crViewer.ReportSource.Close()
+            crViewer.ReportSource.Dispose()
+        End If
+    End Sub
 End Class

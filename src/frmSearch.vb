@@ -177,7 +177,7 @@ Public Class frmSearch
             If strAdminStatus = "Y" And Not IsNothing(CbStatus.SelectedValue) Then
                 strSelect += " AND a.Status = '" + SqlText(CbStatus.SelectedValue) + "' "
             Else
-                strSelect += " AND a.Status = '" + SqlText(CbStatus.SelectedValue) + "' "
+                strSelect += " AND a.Status = '" + status + "' "
             End If
         End If
 

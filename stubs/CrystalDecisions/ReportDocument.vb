@@ -1,9 +1,11 @@
 ' Stand-in for Crystal Reports' ReportDocument: Crystal Reports is a Windows-only renderer that no
 ' registry serves, so this keeps only what frmReport calls. It renders nothing: it holds the data
-' set and the parameter values for the stand-in CrystalReportViewer to list.
+' set and the parameter values for the stand-in CrystalReportViewer to list, until it is closed.
 Namespace CrystalDecisions.CrystalReports.Engine
 
     Public Class ReportDocument
+        Inherits System.ComponentModel.Component
+
         Public ReadOnly Property FileName As String
         Public ReadOnly Property DataSource As DataSet
         Public ReadOnly Property ParameterValues As New Dictionary(Of String, Object)
@@ -22,6 +24,13 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         Public Sub SetParameterValue(ByVal name As String, ByVal value As Object)
             ParameterValues(name) = value
+        End Sub
+
+        ''' <summary>Unloads the report: its file, data set and parameter values are let go.</summary>
+        Public Sub Close()
+            _FileName = Nothing
+            _DataSource = Nothing
+            ParameterValues.Clear()
         End Sub
     End Class
 

@@ -33,6 +33,9 @@ Public Class EntryTests
                 Assert.Equal("070.", entry.txtInvoiceNo.Text)
                 Assert.Equal("USD", DefaultCurrency)
                 Assert.Equal(Now.AddDays(30).ToString("dd'/'MM'/'yyyy"), entry.mtDueDate.Text)
+                entry.mtInvDate.Text = "0101"
+                Handle(entry, "CbCustomer_Validated")
+                Assert.Equal(Now.AddDays(30).ToString("dd'/'MM'/'yyyy"), entry.mtDueDate.Text)
 
                 entry.cmbCustomerName.Text = "PT Maju Jaya"
                 Handle(entry, "cmbCustomerName_KeyDown", EnterKey())
@@ -77,6 +80,7 @@ Public Class EntryTests
     <Fact>
     Public Sub J11_AddDetailCopiesTheTickedChargesAndLocksCustomerAndCurrency()
         Run(Sub(search)
+                Query("INSERT INTO DLV_DO_Detail (DONo, SOSeqNo) VALUES ('DO002', 2)")
                 Dim entry As frmEntry = NewInvoice(search, "C001")
                 DialogSteps.Enqueue(Sub(form)
                                         Dim dialog As frmAddDetail = form
@@ -86,7 +90,13 @@ Public Class EntryTests
                                         dialog.btnOK.PerformClick()
                                         Assert.Equal("W010 - No data is selected.", LastMessage())
                                         Tick(dialog, rows.First(Function(r) r.Cells("colDlvChargeNo").Value = "DC001").Index)
+                                        Handle(dialog, "dgvDetail_CellClick", New DataGridViewCellEventArgs(0, -1))
                                         Assert.Equal(2, rows.Count(Function(r) r.Cells(0).Value = True))
+                                        dialog.dgvDetail.CurrentCell = rows.First(Function(r) r.Cells("colDlvChargeNo").Value = "DC005").Cells(1)
+                                        Handle(dialog, "dgvDetail_KeyDown", New KeyEventArgs(Keys.Space))
+                                        Assert.Equal("W015 - You cannot use this data, already selected data with Currency: IDR", LastMessage())
+                                        Assert.Equal(2, rows.Count(Function(r) r.Cells(0).Value = True))
+                                        Messages.Clear()
                                         Tick(dialog, rows.First(Function(r) r.Cells("colDlvChargeNo").Value = "DC005").Index)
                                         Assert.Equal("W015 - You cannot use this data, already selected data with Currency: IDR", LastMessage())
                                         dialog.btnOK.PerformClick()
@@ -149,6 +159,9 @@ Public Class EntryTests
                 Assert.Equal("100,000.00", entry.txtDiscount.Text)
                 Assert.Equal("70,000.00", entry.txtVAT.Text)
                 Assert.Equal("770,000.00", entry.txtGrandTotal.Text)
+                entry.txtFPNo1.Text = "07"
+                Handle(entry, "txtFPNo1_KeyDown", EnterKey())
+                Assert.Equal("70,000.00", entry.txtVAT.Text)
                 Dim letter As New KeyPressEventArgs("a"c)
                 Handle(entry, "txtDiscount_KeyPress", letter)
                 Assert.True(letter.Handled)
@@ -208,6 +221,7 @@ Public Class EntryTests
     <Fact>
     Public Sub J15_EditSavesTheHeaderAndLinesAndRefusesAChangedInvoice()
         Run(Sub(search)
+                Query("UPDATE ACT_DC_Detail SET Price = 20000.25 WHERE DCNo = 'DC002'")
                 Dim entry As frmEntry = OpenInvoice(search, "INV-0001")
                 entry.btnEdit.PerformClick()
                 AddLines(entry, "DC002")
@@ -221,6 +235,7 @@ Public Class EntryTests
                 Assert.Equal("ADMIN", Scalar("SELECT ModUserID FROM ACT_SlsInv WHERE InvoiceNo = 'INV-0001'"))
                 Assert.Equal("N", Scalar("SELECT Status FROM ACT_SlsInv_Detail WHERE InvoiceNo = 'INV-0001' AND InvSeqNo = 1"))
                 Assert.Equal(2, Scalar("SELECT InvSeqNo FROM ACT_SlsInv_Detail WHERE InvoiceNo = 'INV-0001' AND DCNo = 'DC002'"))
+                Assert.Equal(20000.25D, CDec(Scalar("SELECT Price FROM ACT_SlsInv_Detail WHERE InvoiceNo = 'INV-0001' AND DCNo = 'DC002'")))
                 Assert.IsType(Of DBNull)(Scalar("SELECT NextProcess FROM ACT_DC_Detail WHERE DCNo = 'DC006'"))
 
                 entry.btnEdit.PerformClick()

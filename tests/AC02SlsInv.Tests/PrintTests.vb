@@ -10,12 +10,14 @@ Public Class PrintTests
                 Assert.Contains("DONoRpt: DO006", report)
                 Assert.Contains("INV-0001 | 010.000-25.00000101", report)
                 Assert.Contains("Roof Panel", report)
-                Open(Of frmReport)().Dispose()
+                Dim document As CrystalDecisions.CrystalReports.Engine.ReportDocument = Open(Of frmReport)().crViewer.ReportSource
+                Open(Of frmReport)().Close()
+                Assert.Null(document.FileName)
 
                 entry = OpenInvoice(search, "INV-0002")
                 DialogSteps.Enqueue(Sub(form)
                                         Dim dialog As frmPrintParam = form
-                                        Assert.Equal("15500", dialog.txtRate.Text)
+                                        Assert.Equal("15600", dialog.txtRate.Text)
                                         Handle(dialog, "txtRate_Leave")
                                         Assert.Equal("US Dollar", dialog.lblCurrencyName.Text)
                                         dialog.txtNoPeraturan.Text = "KMK-17"
@@ -25,7 +27,7 @@ Public Class PrintTests
                                     End Sub)
                 entry.btnPreview.PerformClick()
                 report = Open(Of frmReport)().crViewer.ReportText
-                Assert.Contains("RateRpt: 15,500", report)
+                Assert.Contains("RateRpt: 15,600", report)
                 Assert.Contains("CurrNameRpt: US Dollar", report)
                 Assert.Contains("NoKMKRpt: KMK-17", report)
                 Assert.Contains("TglKMKRpt: 01/12/2026", report)

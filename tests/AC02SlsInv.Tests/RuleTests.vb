@@ -30,7 +30,7 @@ Public Class RuleTests
         Run(Sub(search)
                 Dim box As New MaskedTextBox With {.Mask = "##/##/####"}
                 Assert.True(validateDateFormat(box, "Date"))
-                For Each typed In {"0101", "32012026", "01132026"}
+                For Each typed In {"0101", "32012026", "01132026", "30022026"}
                     Messages.Clear()
                     box.Text = typed
                     Assert.False(validateDateFormat(box, "Date"))
@@ -47,6 +47,7 @@ Public Class RuleTests
                 Assert.True(validateDateFormat(box, "Date"))
                 box.Text = Now.AddMonths(2).ToString("ddMMyyyy")
                 Assert.True(validateDateFormat(box, "Date"))
+                Assert.False(validateMandatory(New TextBox With {.Text = "01/2026"}, "Date"))
                 stateEntry = stateSearch
             End Sub)
     End Sub
@@ -71,6 +72,8 @@ Public Class RuleTests
         Assert.Equal("C01", getCode("C01 - PT Maju Jaya"))
         Assert.Equal("AB", fSubString("AB - Name"))
         Assert.Equal("A-B", fSubString("A - B - Name"))
+        Assert.Equal("SPCC", fSubString("SPCC"))
+        Assert.Equal("PT Maju Jaya", getName("C01 - PT Maju Jaya"))
     End Sub
 
     <Fact>
