@@ -3,8 +3,6 @@ Imports System.Reflection
 Partial Public Class frmEntry
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
 #Region "Handle Events"
     Private Sub txtDiscount_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDiscount.Enter
         If txtDiscount.Text.Trim <> "" Then
@@ -404,19 +402,5 @@ Partial Public Class frmEntry
             End If
 
         End If
-    End Sub
-
-    'NOTE: The following procedure is required by the Windows Form Designer
-    'It can be modified using the Windows Form Designer.  
-    'Do not modify it using the code editor.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
     End Sub
 End Class

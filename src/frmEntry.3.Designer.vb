@@ -1,4 +1,0 @@
-Partial Class frmEntry
-    Inherits System.Windows.Forms.Form
-
-End Class
