@@ -24,7 +24,7 @@ Partial Class frmEntry
     Friend WithEvents Panel8 As System.Windows.Forms.Panel
     Friend WithEvents Label26 As System.Windows.Forms.Label
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
-    Friend WithEvents ButtonPanel As System.Windows.Forms.Panel
+    Friend WithEvents pnlBtn As System.Windows.Forms.Panel
     Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents lblDelete As System.Windows.Forms.Label
     Friend WithEvents lblNew As System.Windows.Forms.Label
@@ -70,7 +70,7 @@ Partial Class frmEntry
     Friend WithEvents CbCustomer As System.Windows.Forms.ComboBox
     Friend WithEvents dtInvDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents mtInvDate As System.Windows.Forms.MaskedTextBox
-    Friend WithEvents FpNumber2TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents txtFPNo2 As System.Windows.Forms.TextBox
     Friend WithEvents txtInvoiceNo As System.Windows.Forms.TextBox
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label10 As System.Windows.Forms.Label

@@ -40,7 +40,7 @@ Partial Public Class frmEntry
             Dim FPNo2 As String = FPNo.Substring(4, (FPNo.Length - 4))
             lblVATFlag.Text = FPNo1.Substring(0, 3)
             txtFPNo1.Text = FPNo1.ToString()
-            FpNumber2TextBox.Text = FPNo2.ToString()
+            txtFPNo2.Text = FPNo2.ToString()
             Dim invDate As Date = dtHeader.Rows(0)("InvoiceDate")
             mtInvDate.Text = invDate.ToString("dd'/'MM'/'yyyy")
 
@@ -555,7 +555,7 @@ Partial Public Class frmEntry
                 ' When editing a saved invoice, Enter skips the first tax-invoice part and goes
                 ' straight to the second.
                 If InvoiceNumber <> "" And stateEntry = stateEdit Then
-                    FpNumber2TextBox.Select()
+                    txtFPNo2.Select()
                 Else
                     txtFPNo1.Select()
                 End If
@@ -569,14 +569,14 @@ Partial Public Class frmEntry
         If e.KeyCode = Keys.Enter Then
             If txtFPNo1.Text <> "" Then
                 HitungTotalDetail()
-                FpNumber2TextBox.Select()
+                txtFPNo2.Select()
             Else
                 ShowMessageBox("MANDATORY", "Faktur Pajak 1", "")
                 txtFPNo1.Select()
             End If
         End If
     End Sub
-    Private Sub txtFPNo2_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles FpNumber2TextBox.KeyDown
+    Private Sub txtFPNo2_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtFPNo2.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Not IsNothing(txtFPNo1.Text) Then
                 ' When editing a saved invoice, Enter skips the invoice date and goes to currency.
@@ -587,7 +587,7 @@ Partial Public Class frmEntry
                 End If
             Else
                 ShowMessageBox("MANDATORY", "Faktur Pajak 2", "")
-                FpNumber2TextBox.Select()
+                txtFPNo2.Select()
             End If
         End If
     End Sub

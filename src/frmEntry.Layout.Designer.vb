@@ -23,7 +23,7 @@ Partial Class frmEntry
         Me.lblUsername = New System.Windows.Forms.Label()
         Me.Label26 = New System.Windows.Forms.Label()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
-        Me.ButtonPanel = New System.Windows.Forms.Panel()
+        Me.pnlBtn = New System.Windows.Forms.Panel()
         Me.btnPreview = New System.Windows.Forms.Button()
         Me.lblPreview = New System.Windows.Forms.Label()
         Me.btnDelete = New System.Windows.Forms.Button()
@@ -122,7 +122,7 @@ Partial Class frmEntry
         Me.CbCustomer = New System.Windows.Forms.ComboBox()
         Me.dtInvDate = New System.Windows.Forms.DateTimePicker()
         Me.mtInvDate = New System.Windows.Forms.MaskedTextBox()
-        Me.FpNumber2TextBox = New System.Windows.Forms.TextBox()
+        Me.txtFPNo2 = New System.Windows.Forms.TextBox()
         Me.txtInvoiceNo = New System.Windows.Forms.TextBox()
         Me.Label11 = New System.Windows.Forms.Label()
         Me.Label10 = New System.Windows.Forms.Label()
@@ -147,7 +147,7 @@ Partial Class frmEntry
         Me.pnlHeader.SuspendLayout()
         Me.Panel8.SuspendLayout()
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.ButtonPanel.SuspendLayout()
+        Me.pnlBtn.SuspendLayout()
         Me.pnlEntry.SuspendLayout()
         Me.gbDetail.SuspendLayout()
         CType(Me.GridDetail, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -224,26 +224,26 @@ Partial Class frmEntry
         Me.PictureBox2.TabIndex = 25
         Me.PictureBox2.TabStop = False
         '
-        'ButtonPanel
+        'pnlBtn
         '
-        Me.ButtonPanel.BackColor = System.Drawing.Color.Khaki
-        Me.ButtonPanel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ButtonPanel.Controls.Add(Me.btnPreview)
-        Me.ButtonPanel.Controls.Add(Me.lblPreview)
-        Me.ButtonPanel.Controls.Add(Me.btnDelete)
-        Me.ButtonPanel.Controls.Add(Me.lblDelete)
-        Me.ButtonPanel.Controls.Add(Me.lblNew)
-        Me.ButtonPanel.Controls.Add(Me.btnEdit)
-        Me.ButtonPanel.Controls.Add(Me.btnNew)
-        Me.ButtonPanel.Controls.Add(Me.lblEdit)
-        Me.ButtonPanel.Controls.Add(Me.btnSave)
-        Me.ButtonPanel.Controls.Add(Me.lblSave)
-        Me.ButtonPanel.Controls.Add(Me.btnCancel)
-        Me.ButtonPanel.Controls.Add(Me.lblCancel)
-        Me.ButtonPanel.Location = New System.Drawing.Point(0, 74)
-        Me.ButtonPanel.Name = "pnlBtn"
-        Me.ButtonPanel.Size = New System.Drawing.Size(1222, 56)
-        Me.ButtonPanel.TabIndex = 293
+        Me.pnlBtn.BackColor = System.Drawing.Color.Khaki
+        Me.pnlBtn.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pnlBtn.Controls.Add(Me.btnPreview)
+        Me.pnlBtn.Controls.Add(Me.lblPreview)
+        Me.pnlBtn.Controls.Add(Me.btnDelete)
+        Me.pnlBtn.Controls.Add(Me.lblDelete)
+        Me.pnlBtn.Controls.Add(Me.lblNew)
+        Me.pnlBtn.Controls.Add(Me.btnEdit)
+        Me.pnlBtn.Controls.Add(Me.btnNew)
+        Me.pnlBtn.Controls.Add(Me.lblEdit)
+        Me.pnlBtn.Controls.Add(Me.btnSave)
+        Me.pnlBtn.Controls.Add(Me.lblSave)
+        Me.pnlBtn.Controls.Add(Me.btnCancel)
+        Me.pnlBtn.Controls.Add(Me.lblCancel)
+        Me.pnlBtn.Location = New System.Drawing.Point(0, 74)
+        Me.pnlBtn.Name = "pnlBtn"
+        Me.pnlBtn.Size = New System.Drawing.Size(1222, 56)
+        Me.pnlBtn.TabIndex = 293
         '
         'btnPreview
         '
@@ -397,7 +397,7 @@ Partial Class frmEntry
         Me.pnlEntry.Controls.Add(Me.CbCustomer)
         Me.pnlEntry.Controls.Add(Me.dtInvDate)
         Me.pnlEntry.Controls.Add(Me.mtInvDate)
-        Me.pnlEntry.Controls.Add(Me.FpNumber2TextBox)
+        Me.pnlEntry.Controls.Add(Me.txtFPNo2)
         Me.pnlEntry.Controls.Add(Me.txtInvoiceNo)
         Me.pnlEntry.Controls.Add(Me.Label11)
         Me.pnlEntry.Controls.Add(Me.Label10)
@@ -1144,13 +1144,13 @@ Partial Class frmEntry
         Me.mtInvDate.Size = New System.Drawing.Size(85, 21)
         Me.mtInvDate.TabIndex = 12
         '
-        'FpNumber2TextBox
+        'txtFPNo2
         '
-        Me.FpNumber2TextBox.Location = New System.Drawing.Point(159, 58)
-        Me.FpNumber2TextBox.MaxLength = 16
-        Me.FpNumber2TextBox.Name = "FpNumber2TextBox"
-        Me.FpNumber2TextBox.Size = New System.Drawing.Size(114, 21)
-        Me.FpNumber2TextBox.TabIndex = 11
+        Me.txtFPNo2.Location = New System.Drawing.Point(159, 58)
+        Me.txtFPNo2.MaxLength = 16
+        Me.txtFPNo2.Name = "txtFPNo2"
+        Me.txtFPNo2.Size = New System.Drawing.Size(114, 21)
+        Me.txtFPNo2.TabIndex = 11
         '
         'txtInvoiceNo
         '
@@ -1348,7 +1348,7 @@ Partial Class frmEntry
         Me.Controls.Add(Me.pnlModified)
         Me.Controls.Add(Me.pnlEntry)
         Me.Controls.Add(Me.pnlHeader)
-        Me.Controls.Add(Me.ButtonPanel)
+        Me.Controls.Add(Me.pnlBtn)
         Me.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -1360,8 +1360,8 @@ Partial Class frmEntry
         Me.pnlHeader.ResumeLayout(False)
         Me.Panel8.ResumeLayout(False)
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.ButtonPanel.ResumeLayout(False)
-        Me.ButtonPanel.PerformLayout()
+        Me.pnlBtn.ResumeLayout(False)
+        Me.pnlBtn.PerformLayout()
         Me.pnlEntry.ResumeLayout(False)
         Me.pnlEntry.PerformLayout()
         Me.gbDetail.ResumeLayout(False)

@@ -66,7 +66,7 @@ Partial Public Class frmEntry
             PostPeriod = CbPostPeriod.SelectedValue
             InvoiceNo = txtInvoiceNo.Text.Trim
             FPNo1 = txtFPNo1.Text.Trim
-            FPNo2 = FpNumber2TextBox.Text.Trim
+            FPNo2 = txtFPNo2.Text.Trim
             FPNo = FPNo1 & FPNo2
             CustomerNo = ""
             CustomerName = ""
@@ -226,7 +226,7 @@ Partial Public Class frmEntry
                 If mtDueDate.Text.Trim <> "/  /" Then DueDate = Date.ParseExact(mtDueDate.Text, "dd/MM/yyyy", CultureInfo.CurrentCulture).ToString("yyyy-MM-dd")
                 InvoiceNo = txtInvoiceNo.Text.Trim
                 FPNo1 = txtFPNo1.Text.Trim
-                FPNo2 = FpNumber2TextBox.Text.Trim
+                FPNo2 = txtFPNo2.Text.Trim
                 FPNo = FPNo1 & FPNo2
 
                 TaxExRate = 0
@@ -345,7 +345,7 @@ Partial Public Class frmEntry
         If stateEntry = "new" Then
 
             'If there is First Part of FPNo then check whether this FP no is Master FP
-            If txtFPNo1.Text.Trim <> "" And FpNumber2TextBox.Text.Trim = "" Then
+            If txtFPNo1.Text.Trim <> "" And txtFPNo2.Text.Trim = "" Then
                 Dim boolCheckMasterFP As Boolean = CheckMasterFP(txtFPNo1.Text.Trim)
 
                 If boolCheckMasterFP = False Then

@@ -58,7 +58,7 @@ Partial Public Class frmEntry
 
         ' While fFreeze is False the whole form is disabled, and New and Edit refuse to start.
         If fFreeze() = False Then
-            ButtonPanel.Enabled = False
+            pnlBtn.Enabled = False
             pnlHeader.Enabled = False
             pnlEntry.Enabled = False
         End If
@@ -69,7 +69,7 @@ Partial Public Class frmEntry
 
         Call ToolTip1.SetToolTip(txtInvoiceNo, "If not input, InvoiceNo will be generated automatically.")
         Call ToolTip1.SetToolTip(txtFPNo1, "If new mode, Flag VAT will automatically filled based on Customer selection.")
-        Call ToolTip1.SetToolTip(FpNumber2TextBox, "If blank, FPNo will be generated automatically.")
+        Call ToolTip1.SetToolTip(txtFPNo2, "If blank, FPNo will be generated automatically.")
         Call ToolTip1.SetToolTip(CbCustomer, "Please select Customer.")
         Call ToolTip1.SetToolTip(cmbCustomerName, "You can search by Customer Name.")
         Call ToolTip1.SetToolTip(CbCurrency, "Currency will be automatically selected based on detail transaction.")
@@ -232,7 +232,7 @@ Partial Public Class frmEntry
     Sub SetDisableHeader()
         If InvoiceNumber <> "" Then
             CbPostPeriod.Enabled = False
-            FpNumber2TextBox.ReadOnly = True
+            txtFPNo2.ReadOnly = True
             mtInvDate.ReadOnly = True
             dtInvDate.Enabled = False
             CbCustomer.Enabled = False

@@ -179,7 +179,7 @@ Public Class EntryTests
                 entry.btnSave.PerformClick()
                 Assert.Contains("I002 - Data has been added.", Messages)
                 Assert.Equal("010.000-26.00000001", entry.txtInvoiceNo.Text)
-                Assert.Equal("000-26.00000001", entry.FpNumber2TextBox.Text)
+                Assert.Equal("000-26.00000001", entry.txtFPNo2.Text)
                 Assert.Equal(2, entry.GridDetail.Rows.Count)
                 Assert.Equal(1, Scalar("SELECT LastNo FROM MST_FP_Sequence"))
                 Dim saved As DataTable = Query("SELECT InvoiceAmount, VAT, TotalAmount, EntUserID FROM ACT_SlsInv WHERE InvoiceNo = '010.000-26.00000001'")
@@ -211,7 +211,7 @@ Public Class EntryTests
                 Query("UPDATE MST_FP_Sequence SET Status = 'N'")
                 entry.btnSave.PerformClick()
                 Assert.Equal("W002 - Data related to Master FP does not exist.", LastMessage())
-                entry.FpNumber2TextBox.Text = "000-26.00000777"
+                entry.txtFPNo2.Text = "000-26.00000777"
                 entry.btnSave.PerformClick()
                 Assert.Equal("I002 - Data has been added.", Messages(Messages.Count - 1))
                 Assert.Equal("010.000-26.00000777", Scalar("SELECT FPNo FROM ACT_SlsInv WHERE InvoiceNo = 'INV-0100'"))

@@ -83,7 +83,7 @@ Public Class SearchTests
                 Dim entry As frmEntry = Open(Of frmEntry)()
                 Assert.Equal("INV-0001", entry.txtInvoiceNo.Text)
                 Assert.Equal("010.", entry.txtFPNo1.Text)
-                Assert.Equal("000-25.00000101", entry.FpNumber2TextBox.Text)
+                Assert.Equal("000-25.00000101", entry.txtFPNo2.Text)
                 Assert.Equal("PT Maju Jaya", entry.cmbCustomerName.Text)
                 Assert.Equal("Jl. Industri 1", entry.txtAddress1.Text)
                 Assert.Equal(1, entry.GridDetail.Rows.Count)
