@@ -75,8 +75,6 @@ Module Helpers
 
         Application.EnableVisualStyles()
 
-        Dim frm As New frmSearch
-
         If args.Length = 0 Then
             MessageBox.Show(mArgumentNotFound, mWarning, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Else

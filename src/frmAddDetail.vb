@@ -115,7 +115,7 @@ Public Class frmAddDetail
             cmbPlant.DataSource = MasterLibrary.GetMstPlant(cmbLocation.SelectedValue.ToString().Trim())
             cmbPlant.DisplayMember = "PlantName"
             cmbPlant.ValueMember = "PlantCode"
-            cmbPlant.SelectedValue = (strPlantCode)
+            cmbPlant.SelectedValue = strPlantCode
 
         End If
     End Sub
@@ -133,7 +133,6 @@ Public Class frmAddDetail
         Cursor = Cursors.WaitCursor
 
         Dim strSQL As String
-        Dim strCommercialFlag As String = ""
         Dim strCustomerName As String = frmEntry.cmbCustomerName.Text.Trim
 
         ' Only header and detail lines with status 'Y' are listed, and only detail lines with no
@@ -367,12 +366,6 @@ Public Class frmAddDetail
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        Dim sumTotalCase As Decimal = 0
-        Dim sumTotalQty As Decimal = 0
-        Dim sumTotalWeight As Decimal = 0
-        Dim sumTotalAmount As Decimal = 0
-
-
         Dim seqno As Integer
         ' Ticked rows are numbered on from this value, one each. firstSeqNo is kept so the check
         ' after the loop can tell whether any row was added at all.
@@ -382,13 +375,9 @@ Public Class frmAddDetail
         For i = 0 To dgvDetail.Rows.Count - 1
 
 
-            ' Column 0 is the tick column. An untouched cell holds Nothing, which compares as
-            ' False here.
-            If dgvDetail.Rows(i).Cells(0).Value = True Then
+            ' An untouched tick cell holds Nothing, which compares as False here.
+            If dgvDetail.Rows(i).Cells("colCheck").Value = True Then
 
-
-                Dim DONo As String = ""
-                Dim strExist As String = ""
 
                 ' The new row's index is the row count before Add, because rows are appended at
                 ' the end.
@@ -503,7 +492,6 @@ Public Class frmAddDetail
             frmEntry.txtTotalCase.Text = sumcase
             frmEntry.txtTotalQty.Text = FormattingNoDecimalValue(sumqty.ToString, False, False)
             frmEntry.txtTotalWeight.Text = FormattingNoDecimalValue(sumweigth.ToString, False, False)
-            frmEntry.txtTotalWeight.Text = FormattingNoDecimalValue(sumweigth.ToString, False, False)
             frmEntry.txtTotalAmount.Text = FormattingNoDecimalValue(sumamount.ToString, False, False)
             frmEntry.HitungTotalDetail()
             frmEntry.txtDiscount.Select()
@@ -586,7 +574,7 @@ Public Class frmAddDetail
         ' currency check and same-charge grouping.
         If e.KeyCode = Keys.Space Then
             If Not IsNothing(dgvDetail.CurrentRow) Then
-                dgvDetail_CellClick(sender, New DataGridViewCellEventArgs(0, dgvDetail.CurrentRow.Index))
+                dgvDetail_CellClick(sender, New DataGridViewCellEventArgs(colCheck.Index, dgvDetail.CurrentRow.Index))
             End If
 
         ElseIf e.KeyCode = Keys.Enter Then
@@ -601,8 +589,8 @@ Public Class frmAddDetail
         ' Only a click on the tick column acts. Ticking a row ticks every row with the same charge
         ' number, and unticking one unticks them all. A charge is therefore taken or left as a
         ' whole. A click on a column header acts on no row.
-        If e.ColumnIndex = 0 And e.RowIndex >= 0 Then
-            If dgvDetail.CurrentRow.Cells(0).Value = False Then
+        If e.ColumnIndex = colCheck.Index And e.RowIndex >= 0 Then
+            If dgvDetail.CurrentRow.Cells("colCheck").Value = False Then
                 ' The first ticked row fixes the currency when none is chosen yet. After that,
                 ' rows in any other currency are refused with a message. This keeps the lines
                 ' added to one invoice in one currency.
@@ -613,16 +601,16 @@ Public Class frmAddDetail
                 If currencySelected = dgvDetail.CurrentRow.Cells("colCurrency").Value Then
                     selectedDC = dgvDetail.CurrentRow.Cells("colDlvChargeNo").Value.ToString
                     FindSameDC(selectedDC)
-                    dgvDetail.CurrentRow.Cells(0).Value = True
+                    dgvDetail.CurrentRow.Cells("colCheck").Value = True
                 Else
                     ShowMessageBox("COMMONMSG", "You cannot use this data", "already selected data with Currency: " & currencySelected)
                 End If
             Else
                 selectedDC = dgvDetail.CurrentRow.Cells("colDlvChargeNo").Value.ToString
                 UncheckedSameDC(selectedDC)
-                dgvDetail.CurrentRow.Cells(0).Value = False
+                dgvDetail.CurrentRow.Cells("colCheck").Value = False
                 ' Once nothing is ticked on an invoice with no currency, the next tick fixes it again.
-                If IsNothing(frmEntry.CbCurrency.SelectedValue) And Not dgvDetail.Rows.Cast(Of DataGridViewRow).Any(Function(r) r.Cells(0).Value = True) Then currencySelected = ""
+                If IsNothing(frmEntry.CbCurrency.SelectedValue) And Not dgvDetail.Rows.Cast(Of DataGridViewRow).Any(Function(r) r.Cells("colCheck").Value = True) Then currencySelected = ""
             End If
 
 
@@ -639,7 +627,7 @@ Public Class frmAddDetail
             Dim itmdcno As String
             itmdcno = dgvDetail.Rows(i).Cells("colDlvChargeNo").Value.ToString
             If itmdcno = dcno Then
-                dgvDetail.Rows(i).Cells(0).Value = True
+                dgvDetail.Rows(i).Cells("colCheck").Value = True
             End If
         Next
     End Sub
@@ -652,7 +640,7 @@ Public Class frmAddDetail
             Dim itmdcno As String
             itmdcno = dgvDetail.Rows(i).Cells("colDlvChargeNo").Value.ToString
             If itmdcno = dcno Then
-                dgvDetail.Rows(i).Cells(0).Value = False
+                dgvDetail.Rows(i).Cells("colCheck").Value = False
             End If
         Next
     End Sub

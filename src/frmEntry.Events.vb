@@ -118,9 +118,9 @@ Partial Public Class frmEntry
             Exit Sub
         End If
 
-        Dim msgConf As String = MsgBox(SysMsg.fGetSysMessage("", "", "YESNODEL"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, SysMsg.fGetmessageType("YESNODEL"))
-        ' 6 is the value of MsgBoxResult.Yes. Any other answer leaves the invoice untouched.
-        If msgConf = 6 Then      'yes
+        Dim msgConf As MsgBoxResult = MsgBox(SysMsg.fGetSysMessage("", "", "YESNODEL"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, SysMsg.fGetmessageType("YESNODEL"))
+        ' Only Yes goes on; any other answer leaves the invoice untouched.
+        If msgConf = MsgBoxResult.Yes Then
             GetEdit(InvoiceNumber)
 
             ' This is a soft delete: the header and all its detail rows get Status 'N' instead of
@@ -198,9 +198,9 @@ Partial Public Class frmEntry
 
     Private Sub txtDiscount_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDiscount.KeyPress
         If Not IsNumericOnly(e.KeyChar) Then
-            ' Besides digits, only backspace (Chr 8) and the period (Chr 46) are let through. All
-            ' other keys are swallowed.
-            If e.KeyChar = Chr(8) Or e.KeyChar = Chr(46) Then
+            ' Besides digits, only backspace and the period are let through. All other keys are
+            ' swallowed.
+            If e.KeyChar = ControlChars.Back Or e.KeyChar = "." Then
                 e.Handled = False
             Else
                 e.Handled = True
@@ -210,7 +210,7 @@ Partial Public Class frmEntry
 
     Private Sub txtDP_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDP.KeyPress
         If Not IsNumericOnly(e.KeyChar) Then
-            If e.KeyChar = Chr(8) Or e.KeyChar = Chr(46) Then
+            If e.KeyChar = ControlChars.Back Or e.KeyChar = "." Then
                 e.Handled = False
             Else
                 e.Handled = True

@@ -39,8 +39,8 @@ Partial Public Class frmEntry
             Dim FPNo1 As String = FPNo.Substring(0, 4)
             Dim FPNo2 As String = FPNo.Substring(4, (FPNo.Length - 4))
             lblVATFlag.Text = FPNo1.Substring(0, 3)
-            txtFPNo1.Text = FPNo1.ToString()
-            txtFPNo2.Text = FPNo2.ToString()
+            txtFPNo1.Text = FPNo1
+            txtFPNo2.Text = FPNo2
             Dim invDate As Date = dtHeader.Rows(0)("InvoiceDate")
             mtInvDate.Text = invDate.ToString("dd'/'MM'/'yyyy")
 

@@ -105,7 +105,7 @@ Partial Public Class frmEntry
                 txtAddress1.Text.Trim, txtAddress2.Text.Trim, txtAddress3.Text.Trim, txtAddress4.Text.Trim, txtCity.Text.Trim, txtProvince.Text.Trim,
                 txtKodePos.Text.Trim, txtCountry.Text.Trim, txtPhone.Text.Trim, txtFax.Text.Trim, txtContact.Text.Trim,
                 Currency, DueDate, TaxExRate, TransExRate, TotalCase, TotalQty, TotalWeight,
-                TotalAmount, Discount, DP, VAT, GrandTotal, strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName.ToString)
+                TotalAmount, Discount, DP, VAT, GrandTotal, strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName)
 
 
             ls.Add(sql)
@@ -168,24 +168,24 @@ Partial Public Class frmEntry
                     mySpecCd = GridDetail.Rows(i).Cells("colSpecCd").Value.ToString
                     myCustSpecCd = GridDetail.Rows(i).Cells("colCustSpecCd").Value.ToString
                     myCoating = CStr(getCode(GridDetail.Rows(i).Cells("colCoating").Value.ToString))
-                    myOiling = CStr(GridDetail.Rows(i).Cells("colOiling").Value.ToString.Replace(",", ""))
-                    myThick = CStr(GridDetail.Rows(i).Cells("colThick").Value.ToString.Replace(",", ""))
-                    myWidth = CStr(GridDetail.Rows(i).Cells("colWidth").Value.ToString.Replace(",", ""))
-                    myLen1 = CStr(GridDetail.Rows(i).Cells("colLength1").Value.ToString.Replace(",", ""))
-                    myLen2 = CStr(GridDetail.Rows(i).Cells("colLength2").Value.ToString.Replace(",", ""))
+                    myOiling = GridDetail.Rows(i).Cells("colOiling").Value.ToString.Replace(",", "")
+                    myThick = GridDetail.Rows(i).Cells("colThick").Value.ToString.Replace(",", "")
+                    myWidth = GridDetail.Rows(i).Cells("colWidth").Value.ToString.Replace(",", "")
+                    myLen1 = GridDetail.Rows(i).Cells("colLength1").Value.ToString.Replace(",", "")
+                    myLen2 = GridDetail.Rows(i).Cells("colLength2").Value.ToString.Replace(",", "")
                     myProdNo = GridDetail.Rows(i).Cells("colProductNo").Value.ToString
                     myPartNo = GridDetail.Rows(i).Cells("colPartNo").Value.ToString
                     myPartName = GridDetail.Rows(i).Cells("colPartName").Value.ToString
                     myModel = GridDetail.Rows(i).Cells("colModel").Value.ToString
                     myUOM = CStr(getCode(GridDetail.Rows(i).Cells("colUOM").Value.ToString))
                     myCase = GridDetail.Rows(i).Cells("colCase").Value.ToString
-                    myQty = CStr(GridDetail.Rows(i).Cells("colQty").Value.ToString.Replace(",", ""))
-                    myWeight = CStr(GridDetail.Rows(i).Cells("colWeight").Value.ToString.Replace(",", ""))
-                    myUnitPrice = CStr(GridDetail.Rows(i).Cells("colUnitPrice").Value.ToString.Replace(",", ""))
-                    myAmount = CStr(GridDetail.Rows(i).Cells("colAmount").Value.ToString.Replace(",", ""))
+                    myQty = GridDetail.Rows(i).Cells("colQty").Value.ToString.Replace(",", "")
+                    myWeight = GridDetail.Rows(i).Cells("colWeight").Value.ToString.Replace(",", "")
+                    myUnitPrice = GridDetail.Rows(i).Cells("colUnitPrice").Value.ToString.Replace(",", "")
+                    myAmount = GridDetail.Rows(i).Cells("colAmount").Value.ToString.Replace(",", "")
 
                     sql = SalesInvoice.saveInvoiceDetail(InvoiceNumber, myseqno, myHndClass, myDlvChargeNo, myDCSeqNo, myDONo, myDlvOrderDate, myCommercialFlag, myTAXCode, myFacilityCode, myCustPONo, mySONo, myCustomerNo, myCustSectionNo, mySODate,
-                        myLocation, myPlant, myCommodity, mySpecCd, myCustSpecCd, myCoating, myOiling, myThick, myWidth, myLen1, myLen2, myProdNo, myPartNo, myPartName, myModel, myUOM, myCase, myQty, myWeight, myUnitPrice, myAmount, strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName.ToString)
+                        myLocation, myPlant, myCommodity, mySpecCd, myCustSpecCd, myCoating, myOiling, myThick, myWidth, myLen1, myLen2, myProdNo, myPartNo, myPartName, myModel, myUOM, myCase, myQty, myWeight, myUnitPrice, myAmount, strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName)
 
                     ls.Add(sql)
                 Next
@@ -256,13 +256,12 @@ Partial Public Class frmEntry
 
                 Dim myseqno, myHndClass, myTAXCode, myDlvChargeNo, myDCSeqNo, myFacilityCode, myCustPONo, mySONo, myDONo, myDlvOrderDate, myCommercialFlag,
                     myCustomerNo, myCustSectionNo, mySODate, myLocation, myPlant, myCommodity, mySpecCd, myCustSpecCd, myCoating, myOiling, myThick, myWidth, myLen1, myLen2, myProdNo, myPartNo, myPartName, myModel, myUOM, myCase,
-                    myQty, myWeight, myUnitPrice, myAmount, strDelDetail As String
+                    myQty, myWeight, myUnitPrice, myAmount As String
 
                 For i = 0 To GridDetail.Rows.Count - 1
                     smsg = ""
                     If GridDetail.Rows(i).HeaderCell.Value = "X" Then
-                        strDelDetail = SalesInvoice.DeleteInvDetail(InvoiceNumber, GridDetail.Rows(i).Cells("colseqno").Value.ToString, strUserLogin)
-                        smsg = strDelDetail
+                        smsg = SalesInvoice.DeleteInvDetail(InvoiceNumber, GridDetail.Rows(i).Cells("colseqno").Value.ToString, strUserLogin)
                     ElseIf GridDetail.Rows(i).HeaderCell.Value = "+" Then
                         myseqno = CStr(GridDetail.Rows(i).Cells("colseqno").Value)
                         myHndClass = CStr(getCode(GridDetail.Rows(i).Cells("colHandlingClass").Value.ToString))
@@ -284,11 +283,11 @@ Partial Public Class frmEntry
                         mySpecCd = GridDetail.Rows(i).Cells("colSpecCd").Value.ToString
                         myCustSpecCd = GridDetail.Rows(i).Cells("colCustSpecCd").Value.ToString
                         myCoating = CStr(getCode(GridDetail.Rows(i).Cells("colCoating").Value.ToString))
-                        myOiling = CStr(GridDetail.Rows(i).Cells("colOiling").Value.ToString.Replace(",", ""))
-                        myThick = CStr(GridDetail.Rows(i).Cells("colThick").Value.ToString.Replace(",", ""))
-                        myWidth = CStr(GridDetail.Rows(i).Cells("colWidth").Value.ToString.Replace(",", ""))
-                        myLen1 = CStr(GridDetail.Rows(i).Cells("colLength1").Value.ToString.Replace(",", ""))
-                        myLen2 = CStr(GridDetail.Rows(i).Cells("colLength2").Value.ToString.Replace(",", ""))
+                        myOiling = GridDetail.Rows(i).Cells("colOiling").Value.ToString.Replace(",", "")
+                        myThick = GridDetail.Rows(i).Cells("colThick").Value.ToString.Replace(",", "")
+                        myWidth = GridDetail.Rows(i).Cells("colWidth").Value.ToString.Replace(",", "")
+                        myLen1 = GridDetail.Rows(i).Cells("colLength1").Value.ToString.Replace(",", "")
+                        myLen2 = GridDetail.Rows(i).Cells("colLength2").Value.ToString.Replace(",", "")
                         myProdNo = GridDetail.Rows(i).Cells("colProductNo").Value.ToString
                         myPartNo = GridDetail.Rows(i).Cells("colPartNo").Value.ToString
                         myPartName = GridDetail.Rows(i).Cells("colPartName").Value.ToString
@@ -297,11 +296,11 @@ Partial Public Class frmEntry
                         myCase = GridDetail.Rows(i).Cells("colCase").Value.ToString
                         myQty = FormattingNoDecimalValue(GridDetail.Rows(i).Cells("colQty").Value.ToString.Replace(",", ""), False, False)
                         myWeight = FormattingNoDecimalValue(GridDetail.Rows(i).Cells("colWeight").Value.ToString.Replace(",", ""), False, False)
-                        myUnitPrice = CStr(GridDetail.Rows(i).Cells("colUnitPrice").Value.ToString.Replace(",", ""))
-                        myAmount = CStr(GridDetail.Rows(i).Cells("colAmount").Value.ToString.Replace(",", ""))
+                        myUnitPrice = GridDetail.Rows(i).Cells("colUnitPrice").Value.ToString.Replace(",", "")
+                        myAmount = GridDetail.Rows(i).Cells("colAmount").Value.ToString.Replace(",", "")
 
                         smsg = SalesInvoice.saveInvoiceDetail(InvoiceNumber, myseqno, myHndClass, myDlvChargeNo, myDCSeqNo, myDONo, myDlvOrderDate, myCommercialFlag, myTAXCode, myFacilityCode, myCustPONo, mySONo, myCustomerNo, myCustSectionNo, mySODate,
-                            myLocation, myPlant, myCommodity, mySpecCd, myCustSpecCd, myCoating, myOiling, myThick, myWidth, myLen1, myLen2, myProdNo, myPartNo, myPartName, myModel, myUOM, myCase, myQty, myWeight, myUnitPrice, myAmount, strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName.ToString)
+                            myLocation, myPlant, myCommodity, mySpecCd, myCustSpecCd, myCoating, myOiling, myThick, myWidth, myLen1, myLen2, myProdNo, myPartNo, myPartName, myModel, myUOM, myCase, myQty, myWeight, myUnitPrice, myAmount, strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName)
 
                     End If
 
@@ -346,9 +345,7 @@ Partial Public Class frmEntry
 
             'If there is First Part of FPNo then check whether this FP no is Master FP
             If txtFPNo1.Text.Trim <> "" And txtFPNo2.Text.Trim = "" Then
-                Dim boolCheckMasterFP As Boolean = CheckMasterFP(txtFPNo1.Text.Trim)
-
-                If boolCheckMasterFP = False Then
+                If CheckMasterFP(txtFPNo1.Text.Trim) = False Then
                     ShowMessageBox("NOTEXIST", "Data related to Master FP", "")
                     Return False
                 End If
@@ -426,9 +423,6 @@ Partial Public Class frmEntry
             Else
 
 
-
-                Dim seqno As String
-                seqno = item.Cells("colSeqNo").Value
 
                 If CheckStatusReceipt(InvoiceNumber) = True Then
                     AlreadyReceipt = True

@@ -122,9 +122,8 @@ Partial Public Class frmEntry
             dtDue = dt.AddDays(decDueDate)
             mtDueDate.Text = dtDue.ToString("dd/MM/yyyy")
 
-            Dim dts As Date = dtDue
             ' The picker cannot go earlier than the computed due date. It can only extend it.
-            dtDueDate.MinDate = New Date(dts.Year, dts.Month, dts.Day)
+            dtDueDate.MinDate = New Date(dtDue.Year, dtDue.Month, dtDue.Day)
         End If
     End Sub
 

@@ -20,10 +20,7 @@ Public Class frmReport
         If IsNothing(InvoiceNumber) = False Then
             Dim strReportFile As String = Application.StartupPath & "\Reports\AC02SlsInv-Report.rpt"
             Dim oReport As New ReportDocument
-            Dim strPath As String = Application.StartupPath & "\"
-            Dim dsRPT As DataSet = New DataSet
-
-            dsRPT = SalesInvoice.Print(InvoiceNumber, strUserLogin, "ReportSet")
+            Dim dsRPT As DataSet = SalesInvoice.Print(InvoiceNumber, strUserLogin, "ReportSet")
 
             ' Load the report before setting its data source and parameters.
             oReport.Load(strReportFile)
