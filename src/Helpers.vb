@@ -54,11 +54,7 @@ Module Helpers
     Public mArgumentNotFound As String = "Argument not found !."
     Public excelPath As String
     Public excelConstring, workSheetName As String
-    ''' <summary>
-    ''' Holds the culture's decimal separator, which is '.' or ',' depending on the culture and not
-    ''' necessarily a comma.
-    ''' </summary>
-    Public comma As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator()
+    Public decimalSeparator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator()
     Public mError As String = "Error"
     Public AlreadyReceipt, SelectedCCNo As Boolean
     Public includeVAT, conStr, status, stateEntry, stateList, spath, fileName, strExtension, tempName As String
@@ -787,9 +783,7 @@ Module Helpers
     ''' in the shared flgVal.
     ''' </summary>
     Function validateMandatory(ByVal textFieldName, ByVal strName) As Boolean
-        Dim a As String = "/"
-        Dim b As String = textFieldName.Text
-        If b.IndexOf(a) > -1 Then
+        If textFieldName.Text.IndexOf("/") > -1 Then
             Dim strSplit As String() = textFieldName.Text.Split("/")
             If strSplit.Length < 3 OrElse strSplit(0) = Nothing OrElse strSplit(1) = Nothing OrElse strSplit(2) = Nothing Then
                 ShowMessageBox("MANDATORY", strName, "")
@@ -821,10 +815,6 @@ Module Helpers
             Return True
         Else
             dateText = textFieldName.Text.Trim
-
-            Dim date1 As Integer = DateTime.Now.Day
-            Dim date2 As Integer = DateTime.Now.Month
-            Dim date3 As Integer = DateTime.Now.Year
 
             Dim Words() As String = dateText.Split("/")
 
@@ -880,9 +870,9 @@ Module Helpers
         Else
             If textFieldName.Text <> "" Then
                 If digit > 0 Then
-                    Dim test As Double
-                    Double.TryParse(textFieldName.Text, test)
-                    textFieldName.Text = test.ToString("N" + digit.ToString())
+                    Dim number As Double
+                    Double.TryParse(textFieldName.Text, number)
+                    textFieldName.Text = number.ToString("N" + digit.ToString())
                 End If
                 flgVal = True
             Else

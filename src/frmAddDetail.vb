@@ -454,7 +454,7 @@ Public Class frmAddDetail
 
             Dim sumcase As Decimal = 0
             Dim sumqty As Decimal = 0
-            Dim sumweigth As Decimal = 0
+            Dim sumweight As Decimal = 0
             Dim sumamount As Decimal = 0
 
             ' In new mode every grid row is summed. In edit mode only marked rows count: rows
@@ -464,7 +464,7 @@ Public Class frmAddDetail
                 If stateEntry = stateNew Then
                     sumcase = sumcase + CDec(frmEntry.GridDetail.Rows(i).Cells("colCase").Value)
                     sumqty = sumqty + CDec(frmEntry.GridDetail.Rows(i).Cells("colQty").Value)
-                    sumweigth = sumweigth + CDec(frmEntry.GridDetail.Rows(i).Cells("colWeight").Value)
+                    sumweight = sumweight + CDec(frmEntry.GridDetail.Rows(i).Cells("colWeight").Value)
                     sumamount = sumamount + CDec(frmEntry.GridDetail.Rows(i).Cells("colAmount").Value)
 
 
@@ -472,12 +472,12 @@ Public Class frmAddDetail
                     If frmEntry.GridDetail.Rows(i).HeaderCell.Value = "x" Then
                         sumcase = sumcase - CDec(frmEntry.GridDetail.Rows(i).Cells("colCase").Value)
                         sumqty = sumqty - CDec(frmEntry.GridDetail.Rows(i).Cells("colQty").Value)
-                        sumweigth = sumweigth - CDec(frmEntry.GridDetail.Rows(i).Cells("colWeight").Value)
+                        sumweight = sumweight - CDec(frmEntry.GridDetail.Rows(i).Cells("colWeight").Value)
                         sumamount = sumamount - CDec(frmEntry.GridDetail.Rows(i).Cells("colAmount").Value)
                     ElseIf frmEntry.GridDetail.Rows(i).HeaderCell.Value = "+" Then
                         sumcase = sumcase + CDec(frmEntry.GridDetail.Rows(i).Cells("ColCase").Value)
                         sumqty = sumqty + CDec(frmEntry.GridDetail.Rows(i).Cells("ColQty").Value)
-                        sumweigth = sumweigth + CDec(frmEntry.GridDetail.Rows(i).Cells("ColWeight").Value)
+                        sumweight = sumweight + CDec(frmEntry.GridDetail.Rows(i).Cells("ColWeight").Value)
                         sumamount = sumamount + CDec(frmEntry.GridDetail.Rows(i).Cells("colAmount").Value)
                     End If
 
@@ -491,7 +491,7 @@ Public Class frmAddDetail
 
             frmEntry.txtTotalCase.Text = sumcase
             frmEntry.txtTotalQty.Text = FormattingNoDecimalValue(sumqty.ToString, False, False)
-            frmEntry.txtTotalWeight.Text = FormattingNoDecimalValue(sumweigth.ToString, False, False)
+            frmEntry.txtTotalWeight.Text = FormattingNoDecimalValue(sumweight.ToString, False, False)
             frmEntry.txtTotalAmount.Text = FormattingNoDecimalValue(sumamount.ToString, False, False)
             frmEntry.HitungTotalDetail()
             frmEntry.txtDiscount.Select()

@@ -179,13 +179,13 @@ Partial Public Class frmEntry
 
     ' Rev 1.2 (add new periode if MST_Period already add new latest periode)
     Private Sub CbPostPeriod_DropDown(ByVal sender As Object, ByVal e As EventArgs) Handles CbPostPeriod.DropDown
-        Dim splitCode As String = ""
+        Dim selectedCode As String = ""
 
         ' The current value is saved first because rebinding DataSource resets the selection. It
         ' is restored after the list reloads, so newly added periods show up without losing the
         ' choice.
         If Not IsNothing(CbPostPeriod.SelectedValue) Then
-            splitCode = CbPostPeriod.SelectedValue
+            selectedCode = CbPostPeriod.SelectedValue
         End If
 
         CbPostPeriod.DataSource = MasterLibrary.GetMstPeriod(Assembly.GetExecutingAssembly.GetName.Name)
@@ -193,7 +193,7 @@ Partial Public Class frmEntry
         CbPostPeriod.ValueMember = "DisplayValue"
 
         ' assign back
-        CbPostPeriod.SelectedValue = splitCode
+        CbPostPeriod.SelectedValue = selectedCode
     End Sub
 
     Private Sub txtDiscount_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDiscount.KeyPress
@@ -310,11 +310,11 @@ Partial Public Class frmEntry
     End Sub
 
     Private Sub CbCustomer_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles CbCustomer.DropDown
-        Dim splitCode As String = ""
+        Dim selectedCode As String = ""
 
         ' The selected code is kept across the rebinding below for the same reason.
         If Not IsNothing(CbCustomer.SelectedValue) Then
-            splitCode = CbCustomer.SelectedValue
+            selectedCode = CbCustomer.SelectedValue
         End If
 
         Dim dt As DataTable
@@ -330,7 +330,7 @@ Partial Public Class frmEntry
             CbCustomer.DisplayMember = "CustomerName"
             CbCustomer.ValueMember = "CustomerCode"
         End If
-        CbCustomer.SelectedValue = splitCode
+        CbCustomer.SelectedValue = selectedCode
     End Sub
 
     Private Sub CbCustomer_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CbCustomer.KeyUp
@@ -357,14 +357,14 @@ Partial Public Class frmEntry
         Dim dtTemp As DataTable
 
         dtTemp = DAL.GetDataTable(strSQL)
-        Dim recipient As String = ""
+        Dim approver As String = ""
         If dtTemp.Rows.Count > 0 Then
             ' Only the first active approver row is used. An empty string is returned when there
             ' is none.
-            recipient = dtTemp.Rows(0)("Dummy1").ToString.Trim
+            approver = dtTemp.Rows(0)("Dummy1").ToString.Trim
         End If
 
-        Return recipient
+        Return approver
     End Function
 
     Private Function getDOList(ByVal invNo As String) As String

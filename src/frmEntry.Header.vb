@@ -15,8 +15,8 @@ Partial Public Class frmEntry
     Public Sub GetEdit(invNumber As String)
         Dim dtHeader As New DataTable
         Dim dt As New DataTable
-        Dim price As Decimal
-        Dim rate As Decimal
+        Dim exchangeRate As Decimal
+        Dim taxRate As Decimal
 
         AlreadyReceipt = False
 
@@ -74,21 +74,21 @@ Partial Public Class frmEntry
             mtDueDate.Text = dueDate.ToString("dd'/'MM'/'yyyy")
 
             ' A null tax rate is shown as 0.
-            rate = 0
+            taxRate = 0
             If Not IsDBNull(dtHeader.Rows(0)("TaxRate")) Then
-                rate = dtHeader.Rows(0)("TaxRate")
+                taxRate = dtHeader.Rows(0)("TaxRate")
             End If
 
-            txtTaxExRate.Text = FormattingNoDecimalValue(rate.ToString(), True)
+            txtTaxExRate.Text = FormattingNoDecimalValue(taxRate.ToString(), True)
 
             ' A null exchange rate is shown as 0. A stored rate of exactly 0 is shown as 1.
-            price = 0
+            exchangeRate = 0
             If Not IsDBNull(dtHeader.Rows(0)("ExchangeRate")) Then
-                price = dtHeader.Rows(0)("ExchangeRate")
-                If price = 0 Then price = 1
+                exchangeRate = dtHeader.Rows(0)("ExchangeRate")
+                If exchangeRate = 0 Then exchangeRate = 1
             End If
 
-            txtTransExRate.Text = FormattingNoDecimalValue(price.ToString(), True)
+            txtTransExRate.Text = FormattingNoDecimalValue(exchangeRate.ToString(), True)
 
             ' Status "N" locks the invoice: Edit and Delete are disabled and the entry state
             ' becomes "delete".
@@ -470,17 +470,17 @@ Partial Public Class frmEntry
 
                 CbCustomer.SelectedValue = ""
                 If validateComboBoxCustomerName(cmbCustomerName, cmbCustomerName.Text.Trim) Then
-                    Dim Tbl_IDcompare As DataTable = MasterLibrary.GetMstCustomerByName(cmbCustomerName.Text.Trim)
+                    Dim dt As DataTable = MasterLibrary.GetMstCustomerByName(cmbCustomerName.Text.Trim)
                     ' The code combo is rebound to only the customers matching the typed name,
                     ' narrowing its list.
-                    CbCustomer.DataSource = Tbl_IDcompare
+                    CbCustomer.DataSource = dt
                     CbCustomer.DisplayMember = "CustomerName"
                     CbCustomer.ValueMember = "CustomerCode"
                     searchName = True
                     ' Customer details are loaded only on a single match. Several matches leave
                     ' the code blank for the user to choose.
-                    If Tbl_IDcompare.Rows.Count = 1 Then
-                        CbCustomer.SelectedValue = Tbl_IDcompare.Rows(0)("CustomerCode").ToString()
+                    If dt.Rows.Count = 1 Then
+                        CbCustomer.SelectedValue = dt.Rows(0)("CustomerCode").ToString()
                         getCustomerInfoByCode(CbCustomer.SelectedValue)
                         DefaultCurrency = getCurrencyByCustomerCd(CbCustomer.SelectedValue)
                     Else

@@ -210,7 +210,7 @@ Partial Public Class frmEntry
 
             End If
         ElseIf stateEntry = stateEdit Then
-            Dim smsg As String = ""
+            Dim detailSql As String = ""
             Dim dt0 As DataTable
 
             dt0 = SalesInvoice.GetInvoiceData(InvoiceNumber)
@@ -259,9 +259,9 @@ Partial Public Class frmEntry
                     myQty, myWeight, myUnitPrice, myAmount As String
 
                 For i = 0 To GridDetail.Rows.Count - 1
-                    smsg = ""
+                    detailSql = ""
                     If GridDetail.Rows(i).HeaderCell.Value = "X" Then
-                        smsg = SalesInvoice.DeleteInvDetail(InvoiceNumber, GridDetail.Rows(i).Cells("colseqno").Value.ToString, strUserLogin)
+                        detailSql = SalesInvoice.DeleteInvDetail(InvoiceNumber, GridDetail.Rows(i).Cells("colseqno").Value.ToString, strUserLogin)
                     ElseIf GridDetail.Rows(i).HeaderCell.Value = "+" Then
                         myseqno = CStr(GridDetail.Rows(i).Cells("colseqno").Value)
                         myHndClass = CStr(getCode(GridDetail.Rows(i).Cells("colHandlingClass").Value.ToString))
@@ -299,13 +299,13 @@ Partial Public Class frmEntry
                         myUnitPrice = GridDetail.Rows(i).Cells("colUnitPrice").Value.ToString.Replace(",", "")
                         myAmount = GridDetail.Rows(i).Cells("colAmount").Value.ToString.Replace(",", "")
 
-                        smsg = SalesInvoice.saveInvoiceDetail(InvoiceNumber, myseqno, myHndClass, myDlvChargeNo, myDCSeqNo, myDONo, myDlvOrderDate, myCommercialFlag, myTAXCode, myFacilityCode, myCustPONo, mySONo, myCustomerNo, myCustSectionNo, mySODate,
+                        detailSql = SalesInvoice.saveInvoiceDetail(InvoiceNumber, myseqno, myHndClass, myDlvChargeNo, myDCSeqNo, myDONo, myDlvOrderDate, myCommercialFlag, myTAXCode, myFacilityCode, myCustPONo, mySONo, myCustomerNo, myCustSectionNo, mySODate,
                             myLocation, myPlant, myCommodity, mySpecCd, myCustSpecCd, myCoating, myOiling, myThick, myWidth, myLen1, myLen2, myProdNo, myPartNo, myPartName, myModel, myUOM, myCase, myQty, myWeight, myUnitPrice, myAmount, strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName)
 
                     End If
 
-                    If smsg <> "" Then
-                        ls.Add(smsg)
+                    If detailSql <> "" Then
+                        ls.Add(detailSql)
                     End If
 
 

@@ -7,8 +7,8 @@ Public Class frmPrintParam
     Private Sub frmPrintParam_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.lblUsername.Text = SalesInvoice.getUsername(strUserLogin)
 
-        Dim exRate As Decimal = GetExchangeRate(DefaultCurrency)
-        Me.txtRate.Text = FormattingNoDecimalValue(exRate.ToString, False, False)
+        Dim taxRate As Decimal = GetTaxRate(DefaultCurrency)
+        Me.txtRate.Text = FormattingNoDecimalValue(taxRate.ToString, False, False)
 
         Me.lblCurrencyName.Text = getCurrencyName(DefaultCurrency)
 
@@ -35,7 +35,7 @@ Public Class frmPrintParam
         frRpt.Show()
     End Sub
 
-    Public Function GetExchangeRate(currency As String) As Decimal
+    Public Function GetTaxRate(currency As String) As Decimal
         ' The tax rate of the row in force today. Stays 1 when there is no matching row or the rate
         ' is null or empty.
         Dim rate As Decimal = 1
