@@ -356,7 +356,7 @@ Public Class frmSearch
     End Sub
 #End Region
 
-#Region "Vaidate Format"
+#Region "Validate Format"
 
     Private Sub CbPostPeriod_KeyDown(sender As Object, e As KeyEventArgs) Handles CbPostPeriod.KeyDown
         If e.KeyCode = Keys.Enter Then

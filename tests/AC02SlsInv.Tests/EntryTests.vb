@@ -3,7 +3,7 @@ Public Class EntryTests
     Private Shared ReadOnly Today As String = Now.ToString("dd'/'MM'/'yyyy")
 
     <Fact>
-    Public Sub J7_NewInvoiceStartsClearedWithTodayAndIsRefusedWhileFrozen()
+    Public Sub NewInvoiceStartsClearedWithTodayAndIsRefusedWhileFrozen()
         Run(Sub(search)
                 search.btnNew.PerformClick()
                 Dim entry As frmEntry = Open(Of frmEntry)()
@@ -22,7 +22,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J8_CustomerByCodeFillsItsDataAndByNameNarrowsTheCodes()
+    Public Sub CustomerByCodeFillsItsDataAndByNameNarrowsTheCodes()
         Run(Sub(search)
                 Dim entry As frmEntry = NewInvoice(search, "C002")
                 Assert.Equal("PT Sinar Baja", entry.cmbCustomerName.Text)
@@ -45,7 +45,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J9_CurrencyTakesTodaysRates()
+    Public Sub CurrencyTakesTodaysRates()
         Run(Sub(search)
                 Dim entry As frmEntry = NewInvoice(search, "C002")
                 entry.CbCurrency.SelectedValue = "USD"
@@ -59,7 +59,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J10_DatesAreCheckedForFormAndOpenPeriod()
+    Public Sub DatesAreCheckedForFormAndOpenPeriod()
         Run(Sub(search)
                 Dim entry As frmEntry = NewInvoice(search, "C001")
                 entry.mtInvDate.Text = "0101"
@@ -78,7 +78,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J11_AddDetailCopiesTheTickedChargesAndLocksCustomerAndCurrency()
+    Public Sub AddDetailCopiesTheTickedChargesAndLocksCustomerAndCurrency()
         Run(Sub(search)
                 Query("INSERT INTO DLV_DO_Detail (DONo, SOSeqNo) VALUES ('DO002', 2)")
                 Dim entry As frmEntry = NewInvoice(search, "C001")
@@ -127,7 +127,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J12_RemovingANewLineDropsItsChargeAndASavedLineIsMarked()
+    Public Sub RemovingANewLineDropsItsChargeAndASavedLineIsMarked()
         Run(Sub(search)
                 Dim entry As frmEntry = NewInvoice(search, "C001")
                 AddLines(entry, "DC001", "DC002")
@@ -148,7 +148,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J13_TotalsTakeDiscountAndDownPaymentBeforeVat()
+    Public Sub TotalsTakeDiscountAndDownPaymentBeforeVat()
         Run(Sub(search)
                 Dim entry As frmEntry = NewInvoice(search, "C001")
                 AddLines(entry, "DC001")
@@ -172,7 +172,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J14_SavingANewInvoiceNumbersItAndTakesItsCharges()
+    Public Sub SavingANewInvoiceNumbersItAndTakesItsCharges()
         Run(Sub(search)
                 Dim entry As frmEntry = NewInvoice(search, "C001")
                 AddLines(entry, "DC001")
@@ -194,7 +194,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J14_SaveChecksTheEntryFirst()
+    Public Sub SaveChecksTheEntryFirst()
         Run(Sub(search)
                 Dim entry As frmEntry = NewInvoice(search, "C001")
                 entry.CbCurrency.SelectedValue = "IDR"
@@ -219,7 +219,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J15_EditSavesTheHeaderAndLinesAndRefusesAChangedInvoice()
+    Public Sub EditSavesTheHeaderAndLinesAndRefusesAChangedInvoice()
         Run(Sub(search)
                 Query("UPDATE ACT_DC_Detail SET Price = 20000.25 WHERE DCNo = 'DC002'")
                 Dim entry As frmEntry = OpenInvoice(search, "INV-0001")
@@ -253,7 +253,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J16_DeleteAsksThenSetsTheInvoiceInactive()
+    Public Sub DeleteAsksThenSetsTheInvoiceInactive()
         Run(Sub(search)
                 Dim entry As frmEntry = OpenInvoice(search, "INV-0002")
                 Handle(entry, "btnDelete_Click")
@@ -277,7 +277,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub J17_CancelReloadsTheSavedInvoiceOrClears()
+    Public Sub CancelReloadsTheSavedInvoiceOrClears()
         Run(Sub(search)
                 Dim entry As frmEntry = OpenInvoice(search, "INV-0001")
                 entry.btnEdit.PerformClick()

@@ -1,7 +1,7 @@
 Public Class PrintTests
 
     <Fact>
-    Public Sub J18_PreviewShowsTheInvoiceWithApproverAndDoList()
+    Public Sub PreviewShowsTheInvoiceWithApproverAndDoList()
         Run(Sub(search)
                 Dim entry As frmEntry = OpenInvoice(search, "INV-0001")
                 entry.btnPreview.PerformClick()

@@ -1,7 +1,7 @@
 Public Class SearchTests
 
     <Fact>
-    Public Sub J3_FlagsEnableButtonsAndAdminSeesStatus()
+    Public Sub FlagsEnableButtonsAndAdminSeesStatus()
         Run(Sub(search)
                 Assert.True(search.btnSearch.Enabled)
                 Assert.False(search.btnNew.Enabled)
@@ -14,7 +14,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J4_ClosingIsRefusedWhileAnEntryIsOpen()
+    Public Sub ClosingIsRefusedWhileAnEntryIsOpen()
         Run(Sub(search)
                 search.btnNew.PerformClick()
                 Dim entry As frmEntry = Open(Of frmEntry)()
@@ -29,7 +29,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J5_SearchShowsMatchingInvoicesWithFormattedAmounts()
+    Public Sub SearchShowsMatchingInvoicesWithFormattedAmounts()
         Run(Sub(search)
                 search.txtInvoiceNo.Text = "0001"
                 search.btnSearch.PerformClick()
@@ -63,7 +63,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J5_TypedDatesAndComboValuesAreValidated()
+    Public Sub TypedDatesAndComboValuesAreValidated()
         Run(Sub(search)
                 search.mtInvDateFrom.Text = "32012026"
                 Handle(search, "mtInvDateFrom_KeyDown", EnterKey())
@@ -75,7 +75,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J6_OpeningAnInvoiceFillsTheEntryScreen()
+    Public Sub OpeningAnInvoiceFillsTheEntryScreen()
         Run(Sub(search)
                 search.btnSearch.PerformClick()
                 search.dgvSearch.CurrentCell = search.dgvSearch.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colInvoiceNo").Value = "INV-0001").Cells(1)

@@ -1,7 +1,7 @@
 Public Class StartTests
 
     <Fact>
-    Public Sub J1_StartWithoutArgumentsWarnsAndEnds()
+    Public Sub StartWithoutArgumentsWarnsAndEnds()
         Messages.Clear()
         Using ticker As New Timer With {.Interval = 20}
             AddHandler ticker.Tick, AddressOf AnswerMessages
@@ -13,7 +13,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub J2_StartOpensSearchWithListsAndWritesTheAccessLog()
+    Public Sub StartOpensSearchWithListsAndWritesTheAccessLog()
         Run(Sub(search)
                 Assert.False(search.Modal)
                 Assert.Equal("Administrator", search.lblUsername.Text)
